@@ -238,8 +238,8 @@ Module DatenBank
             ' column list, since ? binds by position.
             CMD.Parameters.Clear()
             ' Date and Time are in brackets because both are reserved words in Access SQL.
-            SQLtext = "INSERT INTO tblVoltechRunID ( RunID,[Date],[Time],ATUnitID,PartID,FixtureID,BatchID,TransformerSerialNo,OverallResult) VALUES  "
-            SQLtext = SQLtext + "(?,?,?,?,?,?,?,?,?)"
+            SQLtext = "INSERT INTO tblVoltechRunID ( RunID,[Date],[Time],ATUnitID,PartID,FixtureID,OperatorID,BatchID,TransformerSerialNo,OverallResult) VALUES  "
+            SQLtext = SQLtext + "(?,?,?,?,?,?,?,?,?,?)"
             CMD.CommandText = SQLtext
             CMD.Parameters.Add("RunID", OleDb.OleDbType.VarChar).Value = g.RunID
             ' Both Date and Time receive the full timestamp ti.
@@ -248,6 +248,7 @@ Module DatenBank
             CMD.Parameters.Add("ATUnitID", OleDb.OleDbType.VarChar).Value = g.AtUnitID.ToString
             CMD.Parameters.Add("PartID", OleDb.OleDbType.VarChar).Value = g.PartID.ToString
             CMD.Parameters.Add("FixtureID", OleDb.OleDbType.VarChar).Value = g.FixtureID.ToString
+            CMD.Parameters.Add("OperatorID", OleDb.OleDbType.VarChar).Value = g.Benutzer
             CMD.Parameters.Add("BatchID", OleDb.OleDbType.VarChar).Value = g.BatchID.ToString
             CMD.Parameters.Add("TransformerSerialNo", OleDb.OleDbType.VarChar).Value = R.SerialNr
             CMD.Parameters.Add("Overallresult", OleDb.OleDbType.VarChar).Value = R.Pass

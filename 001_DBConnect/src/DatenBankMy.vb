@@ -129,8 +129,8 @@ Module DatenBankMy
         If Not ifound Then
             CMD.Parameters.Clear()
             ' Keep the parameter order below in step with this column list.
-            SQLtext = "INSERT INTO tblVoltechRunID ( RunID,Date,Time,ATUnitID,PartID,FixtureID,BatchID,TransformerSerialNo,OverallResult) VALUES  "
-            SQLtext = SQLtext + "(?,?,?,?,?,?,?,?,?)"
+            SQLtext = "INSERT INTO tblVoltechRunID ( RunID,Date,Time,ATUnitID,PartID,FixtureID,OperatorID,BatchID,TransformerSerialNo,OverallResult) VALUES  "
+            SQLtext = SQLtext + "(?,?,?,?,?,?,?,?,?,?)"
             CMD.CommandText = SQLtext
             CMD.Parameters.Add("RunID", MySqlDbType.VarChar).Value = g.RunID
             ' Both columns receive the same timestamp ti.
@@ -139,6 +139,7 @@ Module DatenBankMy
             CMD.Parameters.Add("ATUnitID", MySqlDbType.VarChar).Value = g.AtUnitID.ToString
             CMD.Parameters.Add("PartID", MySqlDbType.VarChar).Value = g.PartID.ToString
             CMD.Parameters.Add("FixtureID", MySqlDbType.VarChar).Value = g.FixtureID.ToString
+            CMD.Parameters.Add("OperatorID", MySqlDbType.VarChar).Value = g.Benutzer
             CMD.Parameters.Add("BatchID", MySqlDbType.VarChar).Value = g.BatchID.ToString
             CMD.Parameters.Add("TransformerSerialNo", MySqlDbType.VarChar).Value = R.SerialNr
             CMD.Parameters.Add("Overallresult", MySqlDbType.VarChar).Value = R.Pass

@@ -327,7 +327,7 @@ Public Class FrBrimenix
                         Takt(testNr).MaxLimit = arrres(akt).Replace(".", ",")
                     End If
                     If Takt(testNr).MinLimit <> 0 Then
-                        Takt(testNr).Checktyp = "DIFF"
+                        If Takt(testNr).MaxLimit <> 0 Then Takt(testNr).Checktyp = "DIFF"
                     Else
                         If Takt(testNr).MaxLimit = 0 Then
                             Takt(testNr).Checktyp = "-"
@@ -442,9 +442,9 @@ Public Class FrBrimenix
             Gitter3.Refresh()
         Else
             For step0 As Integer = 0 To Gitter3.RowCount - 1
-                ' The unit record is written again only when CATID differs from the previous row.
+                ' The unit record is written again only when CATID differs from the previous checked row.
                 ' Consecutive blocks of the same unit write it once.
-                If Gitter3.Item("CATID", step0).Value <> g.AtUnitID Then
+                If Gitter3.Item(0, step0).Value = True AndAlso Gitter3.Item("CATID", step0).Value <> g.AtUnitID Then
                     g.AtUnitID = Gitter3.Item("CATID", step0).Value
                     g.UnitID = Brimenix(step0 + 1).Unitid
                     g.UnitTyp = Brimenix(step0 + 1).Unittyp
@@ -520,7 +520,7 @@ Public Class FrBrimenix
             ux = Date.Parse(g.Datum & " " & TimeValue(g.Zeit))
             ' RunID is built from the trimmed unit ID, the file date and the row time. Each result
             ' ID appends the two-digit test number, e.g. test 3 adds "03".
-            g.RunID = Trim(g.UnitID) & Format(g.Datum, "yyyymmdd") & Format(R.Time, "HHmmss")
+            g.RunID = Trim(g.UnitID) & Format(g.Datum, "yyyyMMdd") & Format(R.Time, "HHmmss")
 
             Dim unitOK As Boolean = False
             If g.SQL(g.AktKonf) = 2 Then
@@ -578,6 +578,7 @@ Public Class FrBrimenix
                 'Daten in neuer Ergebnismenge hinzufügen
             Else
                 If g.Aktualisieren = True Then
+                    If g.SQL(g.AktKonf) <> 2 Then DatenEsetzen(New OleDb.OleDbCommand("", DatenBank.Con), g.RunID, akt)
                 End If
             End If
         Next
@@ -848,7 +849,7 @@ Public Class FrBrimenix
                 If testok = False Then
                     ' New TestID: unit, date and time of the block plus the two-digit test number,
                     ' e.g. test 4 ends in "04".
-                    Takt(i).TestID = Trim(g.UnitID) & Format(g.Datum, "yyyymmdd") & Format(g.Zeit, "HHmmss") & i.ToString("00")
+                    Takt(i).TestID = Trim(g.UnitID) & Format(g.Datum, "yyyyMMdd") & Format(g.Zeit, "HHmmss") & i.ToString("00")
                     If (Takt(i).MinLimit = 0) And (Takt(i).MaxLimit = 0) Then
                     End If
                     If g.SQL(g.AktKonf) = 2 Then

@@ -27,11 +27,11 @@ Public Class FrRKorr
         If FN1 = "" Then
             OpenFileDialog1.Filter = "*.rtk|*.rtk"
             OpenFileDialog1.FileName = "*.rtk"
-            OpenFileDialog1.InitialDirectory = Mtrafo.Konfig.ServPfad
+            OpenFileDialog1.InitialDirectory = Mtrafo.a.ServPfad
             OpenFileDialog1.ShowDialog()
             FN = OpenFileDialog1.FileName
         Else
-            FN = Mtrafo.Konfig.ServPfad + FN1
+            FN = Mtrafo.a.ServPfad + FN1
         End If
         SFN = FN.Split("\"c)
         ' Only the file name is kept, and saving rebuilds the path from the server folder, so a
@@ -65,7 +65,7 @@ Public Class FrRKorr
         Dim Schl As String
         ' This leaves out the new-entry row, and sections are renumbered K1..Kn in grid order.
         AFN1 = DGV1.RowCount - 1
-        FN = Mtrafo.Konfig.ServPfad + TextBox1.Text
+        FN = Mtrafo.a.ServPfad + TextBox1.Text
         If FN > "" Then
             WriteStringIni("allg", "Anzahl", CStr(AFN1), FN)
             For i As Integer = 1 To AFN1

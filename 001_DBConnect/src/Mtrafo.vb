@@ -492,6 +492,15 @@ Module Mtrafo
         txt = GetLingu(ms) & " [" & einheit & "]"
         Return txt
     End Function
+    Public Function GetLingu(t As String) As String
+        'Text zum Schluessel t aus der Tabelle sprache (Schluessel, Deutsch, Englisch), Spalte spr_nr
+        If Not IsNothing(DTSp) Then
+            For Each z As DataRow In DTSp.Rows
+                If z(0).ToString = t Then Return z(spr_nr).ToString
+            Next
+        End If
+        Return t
+    End Function
 
     Public spr_nr As Integer
     Public testfunktion As Boolean

@@ -851,7 +851,7 @@ Public Class FRAnalyse
 
 
         Dim x As New XPen(XColor.FromArgb(255, 0, 0))
-        Dim ffff As New XFont("Verdana", 20, XFontStyle.Bold)
+        Dim ffff As New XFont("Verdana", 20, XFontStyleEx.Bold)
         Dim pfad$
         pfad$ = a.Datapath + "\Chart1.jpeg"
 

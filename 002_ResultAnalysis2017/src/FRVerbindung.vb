@@ -23,9 +23,9 @@ Public Class FRVerbindung
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         'Hier nur das Fenster verstecken
         Timer1.Enabled = False
-        ' The form is hidden, not closed, so the instance and its field values remain for the next
+        ' Close on a dialog only hides it, so the instance and its field values remain for the next
         ' Show.
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -394,7 +394,7 @@ Public Class FRVerbindung
         ' The active profile is saved to the INI file only when the window is left through this
         ' button.
         WriteStringIni("allg", "Aktuell", g.AktKonf, a.IniDatei)
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>

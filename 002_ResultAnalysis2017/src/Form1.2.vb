@@ -17,6 +17,7 @@ Partial Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Applpath As String
         Applpath = Environ$("APPDATA")
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New WindowsFontResolver
 
         ' Indexes 1 to 3 hold the three configurations, and index 0 is not used.
         ReDim g.SQL(3)

@@ -125,11 +125,11 @@ Partial Public Class Form1
         End If
         Dim STarray As String
         If CBStart.Checked Then
-            STarray = "#" & DTPStart.Value.ToShortDateString & " " & DTPStart.Value.ToShortTimeString & "#"
-            STarray = "((tblvoltechrunid.Time)>=#6/8/2020 11:02:58#)"
+            STarray = SqlParam(TestWerte, DTPStart.Value)
             vSQLtest = vSQLtest & " AND tblVoltechrunid.time >= " & STarray
         End If
         If CBEnde.Checked Then
+            vSQLtest = vSQLtest & " AND tblVoltechrunid.time <= " & SqlParam(TestWerte, DTPEnd.Value)
         End If
 
         'Order to view first testname
@@ -207,12 +207,12 @@ Partial Public Class Form1
         'Starttime
         Dim TimeString6 As String
         If CBStart.Checked Then
-            TimeString6 = "#" & DTPStart.Value.ToShortDateString & " " & DTPStart.Value.ToShortTimeString & "#"
-            TimeString6 = "((tblvoltechrunid.Time)>=#6/8/2020 11:02:58#)"
+            TimeString6 = SqlParam(ResultWerte, DTPStart.Value)
             vSqlResult = vSqlResult & " AND tblVoltechrunid.time >= " & TimeString6
         End If
         'Endtime
         If CBEnde.Checked Then
+            vSqlResult = vSqlResult & " AND tblVoltechrunid.time <= " & SqlParam(ResultWerte, DTPEnd.Value)
         End If
         vSqlResult = vSqlResult & ";"
         'Sql Aufstellen beendet
@@ -286,7 +286,7 @@ Partial Public Class Form1
         ' The tests are ordered by testno, so a repeated test number shows up as two neighbouring
         ' rows. The message is shown once, at the first repeat.
         For i = 0 To DGTest.Rows.Count - 1
-            max = DGTest.Item("Ctestno", i).Value
+            max = DGTest.Item("CTestNo", i).Value
             If max = hmax Then
                 MsgBox(GetLingu("unscharf"))
                 Exit For
@@ -330,7 +330,7 @@ Partial Public Class Form1
         page.Orientation = Format
         Gfx = XGraphics.FromPdfPage(page, XGraphicsUnit.Millimeter)
         Dim xPen = New XPen(XColor.FromArgb(255, 0, 0))
-        Dim font = New XFont("Verdana", 20, XFontStyle.Bold)
+        Dim font = New XFont("Verdana", 20, XFontStyleEx.Bold)
         ' Document is recreated here, so only the pages added inside the loop end up in the saved
         ' file.
         Document = New PdfDocument

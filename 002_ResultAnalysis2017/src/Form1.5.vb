@@ -312,7 +312,7 @@ Partial Public Class Form1
             ' Each test takes three CSV columns (number, mnemonic, unit), which is why each limit
             ' below is followed by ";;;". Example: test 5 is written as "005 ".
             inhalt2 = inhalt2 & (i + 1).ToString("000 ") & ";"
-            inhalt2 = inhalt2 + DGTest("Ctestmnemonic", i).Value & ";"
+            inhalt2 = inhalt2 + DGTest("CTestMnemonic", i).Value & ";"
             inhalt2 = inhalt2 & takt(i).WEh & ";"
 
         Next

@@ -655,7 +655,7 @@ Partial Class Form1
         DataGridViewCellStyle1.NullValue = Nothing
         Me.ColDate.DefaultCellStyle = DataGridViewCellStyle1
         resources.ApplyResources(Me.ColDate, "ColDate")
-        Me.ColDate.Name = "ColDate"
+        Me.ColDate.Name = "Coldate"
         Me.ColDate.ReadOnly = True
         '
         'ColTime
@@ -751,7 +751,7 @@ Partial Class Form1
         Me.CTestID.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.DisplayedCells
         Me.CTestID.DataPropertyName = "TestID"
         resources.ApplyResources(Me.CTestID, "CTestID")
-        Me.CTestID.Name = "CTestID"
+        Me.CTestID.Name = "CTestid"
         Me.CTestID.ReadOnly = True
         '
         'CtestMnemonic
@@ -759,7 +759,7 @@ Partial Class Form1
         Me.CtestMnemonic.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
         Me.CtestMnemonic.DataPropertyName = "TestMnemonic"
         resources.ApplyResources(Me.CtestMnemonic, "CtestMnemonic")
-        Me.CtestMnemonic.Name = "CtestMnemonic"
+        Me.CtestMnemonic.Name = "CTestMnemonic"
         Me.CtestMnemonic.ReadOnly = True
         '
         'CTestUnits
@@ -767,7 +767,7 @@ Partial Class Form1
         Me.CTestUnits.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.DisplayedCells
         Me.CTestUnits.DataPropertyName = "TestUnits"
         resources.ApplyResources(Me.CTestUnits, "CTestUnits")
-        Me.CTestUnits.Name = "CTestUnits"
+        Me.CTestUnits.Name = "Ctestunits"
         Me.CTestUnits.ReadOnly = True
         '
         'CCheckType
@@ -783,7 +783,7 @@ Partial Class Form1
         Me.CMinLimit.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.DisplayedCells
         Me.CMinLimit.DataPropertyName = "MinLimit"
         resources.ApplyResources(Me.CMinLimit, "CMinLimit")
-        Me.CMinLimit.Name = "CMinLimit"
+        Me.CMinLimit.Name = "Cminlimit"
         Me.CMinLimit.ReadOnly = True
         '
         'CMaxLimit
@@ -791,14 +791,14 @@ Partial Class Form1
         Me.CMaxLimit.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.DisplayedCells
         Me.CMaxLimit.DataPropertyName = "MaxLimit"
         resources.ApplyResources(Me.CMaxLimit, "CMaxLimit")
-        Me.CMaxLimit.Name = "CMaxLimit"
+        Me.CMaxLimit.Name = "CMaxlimit"
         Me.CMaxLimit.ReadOnly = True
         '
         'CtestNo
         '
         Me.CtestNo.DataPropertyName = "Testno"
         resources.ApplyResources(Me.CtestNo, "CtestNo")
-        Me.CtestNo.Name = "CtestNo"
+        Me.CtestNo.Name = "CTestNo"
         Me.CtestNo.ReadOnly = True
         '
         'Column20
@@ -811,7 +811,7 @@ Partial Class Form1
         'CTemperatur
         '
         resources.ApplyResources(Me.CTemperatur, "CTemperatur")
-        Me.CTemperatur.Name = "CTemperatur"
+        Me.CTemperatur.Name = "Ctemperatur"
         Me.CTemperatur.ReadOnly = True
         Me.CTemperatur.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.CTemperatur.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic

@@ -37,11 +37,11 @@ Module MPDFprint
 
         S = Tx.Split(vbCrLf)
 
-        Dim A(8) As Integer
+        Dim Ap(8) As Integer
 
         ' Every call, including a nested "file" template, starts again with Arial 12. The stored
         ' name, size and bold setting are left unchanged.
-        PD.Font = New XFont("Arial", 12, XFontStyle.Regular)
+        PD.Font = New XFont("Arial", 12, XFontStyleEx.Regular)
         Stift = New XPen(PD.Color, PD.DrawWidth)
 
         For I = 0 To S.Length - 1
@@ -58,7 +58,7 @@ Module MPDFprint
                 w = T.Split("=")
                 ' The 1-based position of "=" is also the 0-based index of the first argument
                 ' character, so it serves as the Substring start for rechteck.
-                A(0) = InStr(1, T, "=")
+                Ap(0) = InStr(1, T, "=")
                 c.Befehl = w(0).Substring(1, w(0).Length - 1)
                 Dim wt() As String
                 wt = w(1).Split(",")
@@ -69,9 +69,9 @@ Module MPDFprint
                         PD.w = wt(2)
                         PD.H = wt(1)
                         If My.Computer.FileSystem.FileExists(PD.Bild) Then
-                            Dim b As Image
-                            b = Image.FromFile(PD.Bild)
-                            Gfx.DrawImage(b, New Rectangle(PD.Ax, PD.Ay, PD.w, PD.H))
+                            Dim b As XImage
+                            b = XImage.FromFile(PD.Bild)
+                            Gfx.DrawImage(b, New XRect(PD.Ax, PD.Ay, PD.w, PD.H))
                             ' After an image or rectangle, both Ax and Ay move to its bottom-right
                             ' corner, so the next relative position starts there.
                             PD.Ax += PD.w
@@ -89,34 +89,34 @@ Module MPDFprint
                         If PD.FontSize = 0 Then PD.FontSize = 1
                         PD.fontname = wt(0)
                         If PD.FontBold = 1 Then
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
                         Else
 
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
                         End If
                     Case "fontsize"
                         ' The template size is divided by 3, so a value of 36 gives a 12-point
                         ' font.
                         PD.FontSize = wt(0) / 3
                         If PD.FontBold = 1 Then
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
                         Else
 
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
                         End If
                     Case "fontbold"
                         ' The whole argument string is taken, and only a value of 1 selects bold.
                         PD.FontBold = w(1)
                         If PD.FontBold = 1 Then
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
                         Else
 
-                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+                            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
                         End If
                     Case "drawwidth"
                         PD.DrawWidth = w(1)
                     Case "rechteck", "recktangle"
-                        Dim rechteck As String = T.Substring(A(0), T.Length - A(0))
+                        Dim rechteck As String = T.Substring(Ap(0), T.Length - Ap(0))
                         t3 = rechteck.Split(",")
                         ' A leading ">" makes the value an offset added to the current position,
                         ' and "<" one subtracted from it. Anything else is an absolute value.
@@ -137,7 +137,7 @@ Module MPDFprint
                         PD.W = CSng(t3(2))
                         PD.H = CSng(t3(3))
                         Stift = New XPen(PD.Color, PD.DrawWidth)
-                        Gfx.DrawRectangle(Stift, New Rectangle(PD.Ax, PD.Ay, PD.w, PD.H))
+                        Gfx.DrawRectangle(Stift, New XRect(PD.Ax, PD.Ay, PD.w, PD.H))
                         PD.Ax += PD.w
                         PD.Ay += PD.H
                     Case "linie"
@@ -211,26 +211,26 @@ Module MPDFprint
                 ' A text can hold up to two fields written as <<name>>. Each field, brackets
                 ' included, is replaced by feld(). For "Sum: <<X>> pts", T1 is "Sum: ", S1 is
                 ' "<<X>>" and T2 is " pts".
-                A(1) = InStr(PD.t, "<<")
-                If A(1) <> 0 Then
-                    PD.T1 = PD.t.Substring(0, A(1) - 1)
+                Ap(1) = InStr(PD.t, "<<")
+                If Ap(1) <> 0 Then
+                    PD.T1 = PD.t.Substring(0, Ap(1) - 1)
 
                     ' InStr positions start at 1, so they are reduced by 1 wherever they are used
                     ' as Substring indexes.
-                    A(2) = InStr(A(1) + 1, PD.t, ">>")
-                    PD.S1 = PD.t.Substring((A(1) - 1), A(2) - A(1) + 2)
-                    If PD.t.Length > (A(2) + 1) Then
-                        PD.T2 = PD.t.Substring(A(2) + 1, PD.t.Length - A(2) - 1)
+                    Ap(2) = InStr(Ap(1) + 1, PD.t, ">>")
+                    PD.S1 = PD.t.Substring((Ap(1) - 1), Ap(2) - Ap(1) + 2)
+                    If PD.t.Length > (Ap(2) + 1) Then
+                        PD.T2 = PD.t.Substring(Ap(2) + 1, PD.t.Length - Ap(2) - 1)
                     End If
                     ' The second search starts at the first ">>", so a second field is looked for
                     ' only after the first one.
-                    A(3) = InStr(A(2), PD.t, "<<")
-                    If A(3) <> 0 Then
-                        A(4) = InStr(A(3) + 1, PD.t, ">>")
-                        PD.T2 = PD.t.Substring(A(2) + 1, A(3) - A(2) - 2)
-                        PD.s2 = PD.t.Substring(A(3) - 1, A(4) - A(3) + 2)
-                        If PD.t.Length > (A(4) + 1) Then
-                            PD.T3 = PD.t.Substring(A(4) + 1, PD.t.Length - A(4) - 1)
+                    Ap(3) = InStr(Ap(2), PD.t, "<<")
+                    If Ap(3) <> 0 Then
+                        Ap(4) = InStr(Ap(3) + 1, PD.t, ">>")
+                        PD.T2 = PD.t.Substring(Ap(2) + 1, Ap(3) - Ap(2) - 2)
+                        PD.s2 = PD.t.Substring(Ap(3) - 1, Ap(4) - Ap(3) + 2)
+                        If PD.t.Length > (Ap(4) + 1) Then
+                            PD.T3 = PD.t.Substring(Ap(4) + 1, PD.t.Length - Ap(4) - 1)
                         End If
 
                         PD.t = PD.T1 & feld(PD.S1) & PD.T2 & feld(PD.s2) & PD.T3
@@ -275,7 +275,7 @@ Module MPDFprint
         PD.w = B
         PD.H = h
         If PD.DrawWidth = 0 Then PD.DrawWidth = 3
-        Gfx.DrawRectangle(PD.Pen, New Rectangle(PD.Ax, PD.Ay, PD.w, PD.H))
+        Gfx.DrawRectangle(PD.Pen, New XRect(PD.Ax, PD.Ay, PD.w, PD.H))
         PD.Ax += PD.w
         PD.Ay += PD.H
 
@@ -317,7 +317,7 @@ Module MPDFprint
     ''' <summary>
     ''' This rebuilds PD.Pen, which RechtEck and Line draw with.
     ''' </summary>
-    Public Sub pen(ByVal c As Color, b As Integer)
+    Public Sub pen(ByVal c As XColor, b As Integer)
         PD.Color = c
         PD.DrawWidth = b
         PD.Pen = New XPen(PD.Color, PD.DrawWidth)
@@ -326,10 +326,10 @@ Module MPDFprint
         If PD.FontSize = 0 Then PD.FontSize = 1
         PD.fontname = Name
         If PD.FontBold = 1 Then
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
         Else
 
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
         End If
     End Sub
     ''' <summary>
@@ -338,10 +338,10 @@ Module MPDFprint
     Public Sub PDSize(ByVal FS As Single)
         PD.FontSize = FS / 3
         If PD.FontBold = 1 Then
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
         Else
 
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
         End If
     End Sub
     Public Sub PDBold(ByVal Fb As Integer)
@@ -349,10 +349,10 @@ Module MPDFprint
         PD.FontBold = Fb
 
         If PD.FontBold = 1 Then
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Bold)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Bold)
         Else
 
-            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyle.Regular)
+            PD.Font = New XFont(PD.fontname, PD.FontSize, XFontStyleEx.Regular)
         End If
     End Sub
 
@@ -366,11 +366,11 @@ Module MPDFprint
     ''' </summary>
     Public Sub Print(ByVal t As String, ByVal x As String, ByVal y As String)
         Dim Sp As String
-        Dim S2 As SizeF
+        Dim S2 As XSize
         Sp = x.Substring(0, 1)
         ' The text is measured before it is positioned, because centring and right-alignment need
         ' its width.
-        S2 = Gfx.MeasureString(t, PD.Font).ToSizeF
+        S2 = Gfx.MeasureString(t, PD.Font)
         Select Case Sp
             Case ">"
                 PD.AX = PD.AX + x.Substring(1)

@@ -15,12 +15,12 @@ Module Mtrafo
     Public xql As String, vbzkAuto As Boolean
     Public ConStr(3) As String
     ''' <summary>
-    ''' Assigning BaseData to BaseDataCopy copies every field of the structure, but the SQL array
+    ''' Assigning g to gd copies every field of the structure, but the SQL array
     ''' inside is shared by reference.
     ''' </summary>
-    Public BaseData, BaseDataCopy As grunddaten, General As allgemein, ResultTable As gtabelle, ReportOptions As rsoptions, Readings As ReadingRecord
-    Public Run As RunRecord, ReportStatus As rsstatus, pn As Object, maxlive As Integer, oSR As Object
-    Public BrimenixBlocks(200) As BrimenixBlock, takt(100) As test, GraphValues(10) As grafwert
+    Public g, gd As grunddaten, a As allgemein, Rsg As gtabelle, op As rsoptions, RD As readings
+    Public R As run, rs As rsstatus, pn As Object, maxlive As Integer, oSR As Object
+    Public BrimenixBlocks(200) As BrimenixBlock, takt(100) As test, Grw(10) As grafwert
 
     Public Structure BrimenixBlock
         Public Start As Integer, Anzahl As Integer, StartKopf As Integer, Batch As String, Benutzer As String
@@ -71,7 +71,7 @@ Module Mtrafo
         Public TempNr As Single, TempID As String, Korrart As String
     End Structure
 
-    Public Structure ReadingRecord
+    Public Structure readings
         Public Reading As Double, Pass As String, Pol As String, PPass As String, ResultID As String
         Public RunID As String, TestID As String, TestNr As String, OC_Comp As String, SC_Comp As String
         Public Load_Comp As String, testStatus As String
@@ -86,9 +86,9 @@ Module Mtrafo
         Public ATEndeZ As Integer, AW As Integer, AW2 As Integer
     End Structure
 
-    Public Structure RunRecord
+    Public Structure run
         Public RunID As String, ResultNr As Long, SerialNr As String, Time As Date, Cycle As String
-        Public MCycle As Double, Pass As String, Part As String, Fixtur As String, FilterSetting As Filter
+        Public MCycle As Double, Pass As String, Part As String, Fixtur As String, F As Filter
     End Structure
 
     Public Structure test
@@ -106,7 +106,7 @@ Module Mtrafo
     ''' example, T = -0.0047 with Eh "F" gives Faktor 1000, WEh "mF" and "-4.700 mF". With NurMW
     ''' set, the unit is left off.
     ''' </summary>
-    Public Function Wandle(ByVal T As Single, ByVal Eh As String, ByRef WEh As String, ByRef Faktor As Double, ByVal NurMW As Boolean) As String
+    Public Function Wandle(ByVal T As Single, ByVal Eh As String, ByRef WEh As String, ByRef Faktor As Double, Optional ByVal NurMW As Boolean = False) As String
         Select Case Abs(T)
             ' Zero must be matched before the pico case, which it would also satisfy.
             Case 0
@@ -173,7 +173,7 @@ Module Mtrafo
     ''' uses a cubic polynomial, and a ratio of 1 or more uses a square-root form. Both branches
     ''' give about 0 at r = R0, and r/R0 = 1.385 gives about 100.
     ''' </summary>
-    Public Function ResistanceToTemperature(ByVal r As Single, ByVal R0 As Single) As Single
+    Public Function PT100(ByVal r As Single, ByVal R0 As Single) As Single
         Dim c(6) As Double
         Dim x As Double
         ' A ratio above about 7.58 makes the root argument negative, so the result is NaN. An R0
@@ -184,12 +184,12 @@ Module Mtrafo
             c(1) = 2.22560617915E+02
             c(2) = 0.252488238815E+02
             c(3) = -0.581268262546E+01
-            ResistanceToTemperature = CSng(c(0) + x * (c(1) + x * (c(2) + x * c(3))))
+            PT100 = CSng(c(0) + x * (c(1) + x * (c(2) + x * c(3))))
         Else
             c(0) = 3.36782144088E+03
             c(1) = 1.30657648633E+07
             c(2) = -1.72354360565E+06
-            ResistanceToTemperature = CSng(c(0) - Sqrt(c(1) + c(2) * x))
+            PT100 = CSng(c(0) - Sqrt(c(1) + c(2) * x))
         End If
     End Function
 

@@ -3,14 +3,6 @@ Imports System.Runtime.InteropServices
 
 Module inidatei
 
-    <DllImport("kernel32")> _
-    Public Function GetPrivateProfileString(ByVal section As String, ByVal key As String, ByVal def As String, ByVal retVal As System.Text.StringBuilder, ByVal size As Integer, ByVal filePath As String) As Integer
-    End Function
-
-    <DllImport("kernel32")> _
-    Public Function WritePrivateProfileString(ByVal section As String, ByVal key As String, ByVal val As String, ByVal filePath As String) As Long
-    End Function
-
     Sub WriteStringIni(ByVal Section As String, ByVal Key As String, ByVal Value As String, ByVal inidatei As String)
         WritePrivateProfileString(Section, Key, Value, inidatei)
     End Sub
