@@ -402,6 +402,7 @@ Public Class FrBrimenix
         If g.abbruch Then
             MsgBox("Einlesen der Daten angebrochen")
             Me.Cursor = Cursors.Default
+            g.abbruch = False
             Exit Sub
         End If
         MsgBox("Einlesen der Daten beendet")

@@ -49,9 +49,7 @@ Public Class FRVerbindung
             Dim vbz() As String = ConStr(1).Split(";")
             For j = 0 To vbz.Length - 1
                 Dim vbz1() As String = vbz(j).Split("=")
-                ' Keys are lowercased but not trimmed here, so a key written with a space before
-                ' "=" matches no Case. Profile 3 trims its keys.
-                Select Case vbz1(0).ToLower
+                Select Case vbz1(0).Trim.ToLower
                     Case "provider"
                         TBProvider1.Text = vbz1(1)
                     Case "integrated security"
@@ -62,7 +60,7 @@ Public Class FRVerbindung
                         TBSecurity1.Text = vbz1(1)
                     Case "user id", "uid"
                         TBLogin1.Text = vbz1(1)
-                    Case "initial catalog"
+                    Case "data source"
                         ' The type code is used as a Boolean here: any nonzero type (SQL Server,
                         ' MySQL) puts the value in the server box, and Access (0) puts it in the
                         ' database box.
@@ -74,7 +72,7 @@ Public Class FRVerbindung
 
                     Case "database"
                         TBDatabase1.Text = vbz1(1)
-                    Case "data source"
+                    Case "initial catalog"
                         TBDatabase1.Text = vbz1(1)
                     Case "initial file name"
                         TBDatabase1.Text = vbz1(1)
@@ -98,7 +96,7 @@ Public Class FRVerbindung
             Dim vbz() As String = ConStr(2).Split(";")
             For j = 0 To vbz.Length - 1
                 Dim vbz1() As String = vbz(j).Split("=")
-                Select Case vbz1(0).ToLower
+                Select Case vbz1(0).Trim.ToLower
                     Case "provider"
                         TBProvider2.Text = vbz1(1)
                     Case "integrated security"
@@ -271,7 +269,7 @@ Public Class FRVerbindung
         ' yet.
         If DBDatei = "" Then DBDatei = Application.CommonAppDataPath
         OpenFileDialog1.FileName = DBDatei
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
         DBDatei = OpenFileDialog1.FileName
         WriteStringIni("allg", "dbpfad", DBDatei, a.IniDatei)
@@ -312,6 +310,7 @@ Public Class FRVerbindung
             ' Embedded backticks are doubled, so the name a`b becomes `a``b`.
             Dim qname As String = "`" & Replace(dbname, "`", "``") & "`"
             s1 = "CREATE DATABASE " & (qname) & " ;"
+            Adocon.Open(ConStr(g.AktKonf))
             ' Any failure skips the remaining statements without a message. ConStr and g.dbname
             ' change only if every statement ran.
             Adocon.Execute(s1)
@@ -359,6 +358,7 @@ Public Class FRVerbindung
         Dim qname As String = "[" & Replace(dbname, "]", "]]") & "]"
 
         s1 = "CREATE DATABASE " & (qname) & ";"
+        Adocon.Open(ConStr(g.AktKonf))
         Adocon.Execute(s1)
         Adocon.Close()
         Adocon.Open()

@@ -31,7 +31,7 @@ Partial Public Class Form1
             MPDFprint.Print(DGRun.Item(9, i).Value, posy(1), PD.AY)
             ' Each run selects its own results, sorted by TestNo, so TestStart and TestEnde index
             ' positions in that sorted list.
-            BSResult.Filter = "TblVoltechRunID.RunID = '" & DGRun("ColRunID", i).Value & "'"
+            BSResult.Filter = If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.RunID", "RunID") & " = '" & DGRun("ColRunID", i).Value & "'"
 
             BSResult.Sort = "TestNo"
             ' b counts only the results actually printed, so each value and its status share one
@@ -50,7 +50,7 @@ Partial Public Class Form1
                     Dim tsta As Integer
                     Dim bstatus As String
                     Dim val As Double
-                    b1 = Werte("TblVoltechRunID.runid")
+                    b1 = Werte(If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.runid", "RunID"))
                     tsta = Werte("TEStNo")
                     bstatus = Werte("PassFail")
                     val = Werte("Result")
@@ -331,7 +331,7 @@ Partial Public Class Form1
         For i = 0 To DGRun.RowCount - 1
             inhalt2 = inhalt2 & i & ";"
             inhalt2 = inhalt2 + (DGRun.Item(9, i).Value & ";;")
-            BSResult.Filter = "TblVoltechRunID.RunID = '" & DGRun("ColRunID", i).Value & "'"
+            BSResult.Filter = If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.RunID", "RunID") & " = '" & DGRun("ColRunID", i).Value & "'"
             BSResult.Sort = "TestNo"
             For j = 0 To BSResult.Count - 1
                 Dim Werte As DataRowView
@@ -340,7 +340,7 @@ Partial Public Class Form1
 
                 Dim b1 As String           'TblVoltechRunID.runid
 
-                b1 = Werte("TblVoltechRunID.runid")
+                b1 = Werte(If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.runid", "RunID"))
                 tsta = Werte("TEStNo")
                 bstatus = Werte("PassFail")
                 val = Werte("Result")

@@ -10,6 +10,7 @@ Public Class frmRegister
     Public Sub New()
         Text = "Registrierung"
         FormBorderStyle = FormBorderStyle.FixedDialog
+        StartPosition = FormStartPosition.CenterParent
         ClientSize = New Size(400, 100)
         LBKey.SetBounds(12, 12, 376, 20)
         LBKey.Text = "KeyFile (*.key)"

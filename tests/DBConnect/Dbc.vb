@@ -34,6 +34,23 @@ Namespace DBConnectTests
             Return CInt(Sql("SELECT COUNT(*) FROM " & tabelle & " WHERE RunID LIKE '" & unit & "%'"))
         End Function
 
+        ''' <summary>Bedient wie ein Benutzer den Dateidialog von FrBrimenix (Mono) mit namen und schließt die Meldungen.</summary>
+        Function Bediene(b As DBConnect.FrBrimenix, Optional namen As String = "") As Timer
+            Dim fd = GetType(FileDialog), fl = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   If CType(fd.GetField("form", fl).GetValue(b.OpenFileDialog1), Form).Visible Then
+                                       CType(fd.GetField("fileNameComboBox", fl).GetValue(b.OpenFileDialog1), ComboBox).Text = namen
+                                       CType(fd.GetField("openSaveButton", fl).GetValue(b.OpenFileDialog1), Button).PerformClick()
+                                   End If
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Return t
+        End Function
+
         ''' <summary>Ruft eine private Routine von FrBrimenix.</summary>
         Function Rufe(f As Object, name As String, ParamArray args() As Object) As Object
             Return f.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)

@@ -14,7 +14,7 @@ Namespace DBConnectTests
             Dim b = Oeffnen()
             Rufe(b, "Lesen", Beispiel)
             Dim bloecke = {({"DBC-PART-A", "DBC-B1", "DBCop1", "DBCFX1", "15.03.2024", "10:15:01", "3"}), ({"DBC-PART-B", "DBC-B2", "DBCop2", "DBCFX2", "15.03.2024", "11:20:00", "2"})}
-            For r = 0 To 1
+            For Each r In {0, 1}
                 Assert.Equal(bloecke(r), {1, 2, 3, 4, 5, 6, 7}.Select(Function(c) CStr(b.Gitter3.Item(c, r).Value)).ToArray)
             Next
             Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, 1))
@@ -30,13 +30,15 @@ Namespace DBConnectTests
         Public Sub Schreiben_legt_Geraet_Tests_Laeufe_Ergebnisse_an_und_doppelt_nichts()
             Dim b = Oeffnen()
             Rufe(b, "Lesen", Datei("DBT0003"))
-            Rufe(b, "LesenSchreiben", False)
+            Dim t = Bediene(b)
+            b.TSLesenschreiben.PerformClick()
             Assert.Equal(5, Anzahl("tblVoltechRunID", "DBT0003"))
             ' vier Tests je Lauf; PHAS hat die Prüfart "-" und keine TestID
             Assert.Equal(20, Anzahl("tblVoltechResults", "DBT0003"))
             Assert.Equal("DBCop2", Sql("SELECT OperatorID FROM tblVoltechRunID WHERE TransformerSerialNo = 'SN101' AND RunID LIKE 'DBT0003%'"))
             Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tblVoltechATUnitID WHERE ATUnitID = 'AT3600DBT0003'"))
-            Rufe(b, "LesenSchreiben", False)
+            b.TSLesenschreiben.PerformClick()
+            t.Stop()
             Assert.Equal(5, Anzahl("tblVoltechRunID", "DBT0003"))
             Assert.Equal(20, Anzahl("tblVoltechResults", "DBT0003"))
             b.ToolStripButton1.PerformClick()
@@ -76,10 +78,13 @@ Namespace DBConnectTests
             Dim b = Oeffnen()
             Rufe(b, "Lesen", Datei("DBT0005"))
             AddHandler b.TSSL2.TextChanged, Sub() If b.TSSL1.Text = "Daten schreiben" Then b.ToolStripButton3.PerformClick()
-            DBConnect.Mtrafo.g.abbruch = False
-            Rufe(b, "LesenSchreiben", False)
-            Assert.True(DBConnect.Mtrafo.g.abbruch)
+            Dim t = Bediene(b)
+            b.TSLesenschreiben.PerformClick()
+            t.Stop()
             Assert.Equal(3, Anzahl("tblVoltechRunID", "DBT0005"))
+            ' danach zeigt ein Klick auf einen Block wieder dessen Tests
+            Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, 1))
+            Assert.True(b.Gitter3.Enabled)
             b.ToolStripButton1.PerformClick()
         End Sub
 
@@ -90,20 +95,7 @@ Namespace DBConnectTests
             Datei("DBT0006", , ordner)
             Datei("DBT0007", "16.03.2024", ordner)
             b.OpenFileDialog1.InitialDirectory = ordner
-            ' Bedient den Dateidialog (Mono) und schließt die Schlussmeldung.
-            Dim t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   Dim fd = GetType(FileDialog)
-                                   Dim fl = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                                   If CType(fd.GetField("form", fl).GetValue(b.OpenFileDialog1), Form).Visible Then
-                                       CType(fd.GetField("fileNameComboBox", fl).GetValue(b.OpenFileDialog1), ComboBox).Text = """DBT0006.brimenix"" ""DBT0007.brimenix"""
-                                       CType(fd.GetField("openSaveButton", fl).GetValue(b.OpenFileDialog1), Button).PerformClick()
-                                   End If
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
+            Dim t = Bediene(b, """DBT0006.brimenix"" ""DBT0007.brimenix""")
             b.TSBVerzeichnis.PerformClick()
             t.Stop()
             Assert.Equal(5, Anzahl("tblVoltechRunID", "DBT0006"))
