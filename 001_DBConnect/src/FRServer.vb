@@ -38,7 +38,7 @@ Public Class FRServer
             TScanner.DropDownItems.Add(CommNamen(i))
 
         Next i
-        a.scanneranschluss = GetStringIni("allg", "scanner", "keinner", 10, a.IniDatei)
+        a.scanneranschluss = GetStringIni("allg", "scanner", "keiner", 10, a.IniDatei)
         For i = 0 To TScanner.DropDownItems.Count - 1
             ' The scanner label is shown only when the saved value matches a menu item text.
             If TScanner.DropDownItems(i).Text = a.scanneranschluss Then
@@ -586,10 +586,10 @@ Public Class FRServer
                     Case "Temperaturmessung PT1000"
                         Temp = MUPlinear.PT100(takt(i).Wert, 1000)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
-                    Case "Temperaturmessung NI100"
+                    Case "Temperaturmessung Ni100"
                         Temp = MUPlinear.NI100(takt(i).Wert, 100)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
-                    Case "Temperaturmessung NI1000"
+                    Case "Temperaturmessung Ni1000"
                         Temp = MUPlinear.NI100(takt(i).Wert, 1000)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
                     Case "Temperarurkorrektur Widerstand"

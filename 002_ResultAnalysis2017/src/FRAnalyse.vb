@@ -34,8 +34,8 @@ Public Class FRAnalyse
 
         TBTol1.Text = inidatei.GetStringIni("franzeige", "toleranz1", "5", 10, a.IniDatei)
         TBSchritt1.Text = inidatei.GetStringIni("franzeige", "schritt1", "100", 10, a.IniDatei)
-        Misoll1.Text = inidatei.GetStringIni("franzeige", "xachse", "", 30, a.IniDatei)
-        KAchse1.Text = inidatei.GetStringIni("franzeige", "misoll", "", 30, a.IniDatei)
+        Misoll1.Text = inidatei.GetStringIni("franzeige", "misoll", "", 30, a.IniDatei)
+        KAchse1.Text = inidatei.GetStringIni("franzeige", "xachse", "", 30, a.IniDatei)
         TSCgutschlecht.Items.Add(MSprache.GetLingu("gutschl"))
         TSCgutschlecht.Items.Add(MSprache.GetLingu("ngut"))
         TSCgutschlecht.Items.Add(MSprache.GetLingu("nschlecht"))
@@ -882,6 +882,7 @@ Public Class FRAnalyse
         Call PDSize(10)
         Call Pinsel(XColors.Black)
         g.MK3pfad = a.Datapath + "\"
+        Rsg.Test = testnr : mneu_Click(sender, e)
         Call PDFLesmaske("Bericht.mk3")
 
         pfad = a.Datapath + "\RSPrint.pdf"

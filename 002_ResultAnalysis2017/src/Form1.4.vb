@@ -367,10 +367,10 @@ Partial Public Class Form1
                 wFisrt = 1
             End If
             Dim vlg As String = My.Settings.Vorlage
-            ' The template setting is split at backslashes. For example, "D:\a\b.pdf" gives
+            ' The template setting is split at backslashes (or slashes). For example, "D:\a\b.pdf" gives
             ' MK3pfad "D:\a\" and the file name "b.pdf". A value without a backslash stops the
             ' report before anything is saved.
-            Dim Adresse() = vlg.Split("\")
+            Dim Adresse() = vlg.Split("\"c, "/"c)
             g.MK3pfad = ""
             If Adresse.Length > 1 Then
                 For i As Integer = 0 To Adresse.Length - 2

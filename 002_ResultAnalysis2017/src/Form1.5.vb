@@ -24,7 +24,7 @@ Partial Public Class Form1
             If PD.AY > Gfx.PageSize.Height * 0.9 Then
                 DatenSchreiben = 1    '' gibt an, dass auf der neuen Seite Testdaten gedruckt
                 'werden müssen
-                Start = i + 1
+                Start = i
                 Exit Function
             End If
             MPDFprint.Print(CStr(i + 1), posy(0), PD.AY)
@@ -264,7 +264,7 @@ Partial Public Class Form1
         End
     End Sub
     Private Sub MK3HelpToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MK3HelpToolStripMenuItem.Click
-        Dim Name As String = Mtrafo.a.Datapath & "MK3_Seitenbeschreibungssprache.pdf"
+        Dim Name As String = Mtrafo.a.Datapath & "\MK3_Seitenbeschreibungssprache.pdf"
         ' The embedded PDF is written out only once; an existing file is opened as it is.
         If My.Computer.FileSystem.FileExists(Name) = False Then
             Dim byteArray As Byte() = My.Resources.MK3_Seitenbeschreibungssprache

@@ -1,0 +1,108 @@
+Imports ResultAnalysis2017
+
+Namespace ResultAnalysisTests
+    ''' <summary>The jobs of ResultAnalysis' main window, each as a user does it.</summary>
+    Public Class Form1Tests
+        Function Liste(l As ListBox) As String
+            Return String.Join(",", l.Items.Cast(Of String).Where(Function(s) s.Contains("RA")))
+        End Function
+
+        <Fact> Public Sub StartFindetTabellenUndFuelltListen()
+            Dim f = Oeffnen()
+            Dim v = ResultAnalysis2017.My.MyProject.Forms.FRVerbindung
+            Assert.False(Mtrafo.Olock.IsRegistered)
+            Assert.True(Mtrafo.Olock.StartedCount > 0)
+            Assert.Equal("Mittelwert", GetLingu("mittw"))
+            Assert.False(v.Visible)
+            Assert.Equal("gefunden", v.DG1(1, 1).Value)
+            Assert.Equal("AT3600-RA01,ATi-RA02|RA-P1,RA-P2|RA-B1,RA-B2,RA-B3|RA-Anna,RA-Bernd",
+                         String.Join("|", {Liste(f.CBGerät), Liste(f.CBTeil), Liste(f.CBAuftrag), Liste(f.CBPrüfer)}))
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub AuswahlEngtEinUndZuruecksetzenLoest()
+            Dim f = Oeffnen()
+            Waehle(f.CBTeil, "RA-P1")
+            Assert.Equal("Part=RA-P1", f.LBPart.Text)
+            Assert.Equal("AT3600-RA01,ATi-RA02|RA-B1,RA-B2", Liste(f.CBGerät) & "|" & Liste(f.CBAuftrag))
+            Waehle(f.CBGerät, "AT3600-RA01")
+            Waehle(f.CBAuftrag, "RA-B1")
+            Waehle(f.CBPrüfer, "RA-Anna")
+            Assert.Equal("RA-AT1 RA-P1 RA-B1 RA-Anna", String.Join(" ", Mtrafo.R.F.Unit, Mtrafo.R.F.Part, Mtrafo.R.F.Batch, Mtrafo.R.F.Oper))
+            For Each b In {f.BTgerät, f.Btteil, f.BtAuftrag, f.BtPrüfer}
+                b.PerformClick()
+            Next
+            Assert.Equal("", Mtrafo.R.F.Unit & Mtrafo.R.F.Part & Mtrafo.R.F.Batch & Mtrafo.R.F.Oper)
+            Assert.Equal("Part =", f.LBPart.Text)
+            Assert.Equal("RA-P1,RA-P2", Liste(f.CBTeil))
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub ZuweisenZaehltLaeufeTestsUndErgebnisse()
+            Dim t = Melder()
+            Dim f = Oeffnen()
+            f.BTZuweis.PerformClick()
+            Assert.Equal("Es wurde nichts Ausgewählt", Meldungen.Last)
+            Waehle(f.CBTeil, "RA-P1")
+            f.BTZuweis.PerformClick()
+            t.Stop()
+            Assert.Equal("4 2 3 12", String.Join(" ", f.DGRun.RowCount, f.DGTest.RowCount, f.TSLTests.Text, f.TSLresults.Text))
+            Assert.Equal("3 75,00 % 1 25,00 % 1 25,00 %", String.Join(" ", f.TBPass.Text, f.TBPassP.Text, f.TBFail.Text, f.TBFailP.Text, f.TBReRun.Text, f.TBReRunP.Text))
+            f.RBPass.Checked = True
+            f.BTZuweis.PerformClick()
+            Assert.Equal("RA-1 RA-4", String.Join(" ", f.DGRun("ColRunID", 0).Value, f.DGRun("ColRunID", 1).Value))
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub LaufZeigtErgebnisseInUmgerechnetenEinheiten()
+            Dim f = Oeffnen()
+            Waehle(f.CBTeil, "RA-P1")
+            f.BTZuweis.PerformClick()
+            Klick(f.DGRun, 1)
+            Assert.Equal("1|R|mOhm|7,100 |4|6", Zeile(f.DGRes, 0))
+            Assert.Equal("2|LS|µH|990,000 |900|1100", Zeile(f.DGRes, 1))
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub StartUndEndeGrenzenDieLaeufeEin()
+            Dim f = Oeffnen()
+            Waehle(f.CBTeil, "RA-P1")
+            f.BTZuweis.PerformClick()
+            Klick(f.LBStart)
+            Klick(f.DGRun, 2, True)
+            Assert.Equal(#3/5/2024 10:00:00 AM#, f.DTPStart.Value)
+            f.CBStart.Checked = True
+            Assert.Equal(2, f.DGRun.RowCount)
+            Klick(f.LBEnde)
+            Klick(f.DGRun, 0, True)
+            f.CBEnde.Checked = True
+            Assert.Equal("RA-3 1", f.DGRun("ColRunID", 0).Value & " " & f.DGRun.RowCount)
+            ' Assigning with both ticked takes the chosen times as parameters.
+            f.BTZuweis.PerformClick()
+            Assert.Equal("12", f.TSLresults.Text)
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub CsvExportSchreibtGrenzenUndLaeufe()
+            Dim datei = Path.Combine(Path.GetTempPath, "ra_export.csv")
+            File.Delete(datei)
+            Dim f = Oeffnen()
+            Waehle(f.CBTeil, "RA-P1")
+            f.BTZuweis.PerformClick()
+            Dim t = Melder(f.SaveFileDialog1, datei)
+            f.TSBExport.PerformClick()
+            t.Stop()
+            Dim csv = File.ReadAllText(datei)
+            Assert.Contains("Part#:RA-P1;;", csv)
+            Assert.Contains(";;Min;;4,0000;;;0,9000;;;", csv)
+            Assert.Contains("1;FAIL;;FAIL;7,1000;;PASS;0,9900;;", csv)
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub EndeSchliesstDasFenster()
+            Dim f = Oeffnen()
+            f.TSBEnde.PerformClick()
+            Assert.True(f.IsDisposed)
+        End Sub
+    End Class
+End Namespace
