@@ -196,7 +196,9 @@ Public Class FRServer
 
             ' Any process whose name contains "Server" counts as the server running.
             For Each prozess As Process In Process.GetProcesses
-                If InStr(prozess.ProcessName, "Server") <> 0 Then iAnzahl += 1
+                ' Under Mono a process that ends during this loop has no name any more and is skipped.
+                Try : If InStr(prozess.ProcessName, "Server") <> 0 Then iAnzahl += 1
+                Catch ex As InvalidOperationException : End Try
             Next
 
             If iAnzahl = 0 Then
@@ -586,7 +588,7 @@ Public Class FRServer
                     Case "Temperaturmessung PT1000"
                         Temp = MUPlinear.PT100(takt(i).Wert, 1000)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
-                    Case "Temperaturmessung Ni100"
+                    Case "Temperaturmessung NI100"
                         Temp = MUPlinear.NI100(takt(i).Wert, 100)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
                     Case "Temperaturmessung Ni1000"

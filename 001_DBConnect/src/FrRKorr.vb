@@ -33,7 +33,7 @@ Public Class FrRKorr
         Else
             FN = Mtrafo.a.ServPfad + FN1
         End If
-        SFN = FN.Split("\"c)
+        SFN = FN.Split("\"c, "/"c)
         ' Only the file name is kept, and saving rebuilds the path from the server folder, so a
         ' file picked elsewhere is saved there.
         TextBox1.Text = SFN(SFN.Length - 1)

@@ -203,6 +203,7 @@ Public Class FRAnalyse
 
         DatenBank.BSResult.Filter = "testID = '" & testid.Trim & "'"
         DatenBank.BSResult.Sort = "date"
+        If DatenBank.BSResult.Count = 0 Then DatenBank.BSTest.Filter = "" : Exit Sub
 
         Dim x0 As DataRowView
         x0 = DatenBank.BSTest.Item(0)

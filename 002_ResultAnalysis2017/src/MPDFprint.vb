@@ -83,7 +83,7 @@ Module MPDFprint
                         PD.File = wt(0)
                         PDFLesmaske(PD.File)
                     Case "color"
-                        PD.Color = XColor.FromName(wt(0))
+                        PD.Color = XColor.FromArgb(Color.FromName(wt(0)).ToArgb)
                     Case "fontname"
                         ' A font size of 0 is raised to 1 before the font is built.
                         If PD.FontSize = 0 Then PD.FontSize = 1

@@ -4,7 +4,7 @@ Namespace ResultAnalysisTests
     ''' <summary>The jobs of ResultAnalysis' main window, each as a user does it.</summary>
     Public Class Form1Tests
         Function Liste(l As ListBox) As String
-            Return String.Join(",", l.Items.Cast(Of String).Where(Function(s) s.Contains("RA")))
+            Return String.Join(",", l.Items.Cast(Of String).Where(Function(s) s Like "*RA[-0]*"))
         End Function
 
         <Fact> Public Sub StartFindetTabellenUndFuelltListen()

@@ -1,0 +1,209 @@
+Imports MySql.Data.MySqlClient
+Imports PdfSharp.Drawing
+Imports PdfSharp.Pdf
+Imports ResultAnalysis2017
+Imports Tests.ResultAnalysisTests.Ra
+
+Namespace ReportTests
+    ''' <summary>PDF report, paths, analysis, info and help of ResultAnalysis on the runs of rpt_data.sql (all named RPT-...).</summary>
+    Friend Module Rpt
+        Public Const Ordner = "/usr/share/TALSAVEX/"
+
+        ''' <summary>Opens the program's main window (the default instance, which FRAnalyse reads) and assigns part teil.</summary>
+        Function Oeffnen(Optional teil As String = "RPT-P") As Form1
+            Using c As New MySqlConnection(GetStringIni("allg", "constr1", "", 300, Ordner & "trafotester.ini"))
+                c.Open()
+                Call New MySqlCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ResultAnalysis", "rpt_data.sql")), c).ExecuteNonQuery()
+            End Using
+            Dim f = ResultAnalysis2017.My.MyProject.Forms.Form1
+            f.Show()
+            Waehle(f.CBTeil, teil)
+            f.BTZuweis.PerformClick()
+            Return f
+        End Function
+
+        ''' <summary>Runs a poppler tool (pdftotext -layout, pdfinfo) and returns what it prints.</summary>
+        Function Pdf(datei As String, Optional tool As String = "pdftotext") As String
+            Dim p = Process.Start(New ProcessStartInfo(tool, If(tool = "pdftotext", "-layout ", "") & datei & If(tool = "pdftotext", " -", "")) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd
+        End Function
+
+        ''' <summary>Once a dialog of type T shows, hands it to tun (the test's user).</summary>
+        Function Im(Of T As Form)(tun As Action(Of T)) As Timer
+            Dim tm As New Timer With {.Interval = 150}
+            AddHandler tm.Tick, Sub()
+                                    Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                    If d IsNot Nothing Then tm.Stop() : tun(d)
+                                End Sub
+            tm.Start()
+            Return tm
+        End Function
+
+        ''' <summary>Runs a click whose handler ends in Process.Start of a PDF (may fail on this machine).</summary>
+        Sub Oeffnend(a As Action)
+            Try
+                a()
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
+        End Sub
+    End Module
+
+    Public Class ReportTests
+        <Fact> Public Sub PdfBerichtHochUndQuerNachVorlage()
+            Dim ziel = Path.GetTempPath & "rpt_bericht.pdf", s = ResultAnalysis2017.My.MySettings.Default
+            Dim f = Oeffnen(), t = Melder()
+            s.Vorlage = "Vorlage1.mk3"
+            f.TSBPdf.PerformClick()
+            Assert.Equal("Keine gültige Vorlage vorhanden", Meldungen.Last)
+            s.Vorlage = Ordner & "Vorlage1.mk3"
+            s.Ziel = ziel
+            f.TSBPdf.PerformClick()
+            Dim text = Pdf(ziel)
+            For Each k In {"Part: RPT-P", "Datum: 10-05-2024", "Anzahl: 6", "Pass: 5", "Fail: 1", "001 R +Ohm", "002 LS +µH", "Max +1100,0000"}
+                Assert.Matches(k, text)
+            Next
+            Assert.Matches("\n *6 +FAIL +5,6000 +FAIL +950,0000 +PASS", text)
+            Assert.Contains("595 x 842", Pdf(ziel, "pdfinfo"))
+            f.TSBPdfquer.PerformClick()
+            Assert.Contains("842 x 595", Pdf(ziel, "pdfinfo"))
+            t.Stop()
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub PfadeOkSpeichertAbbruchVerwirft()
+            Dim f = Oeffnen(), s = ResultAnalysis2017.My.MySettings.Default
+            s.Vorlage = "\a\alt.mk3"
+            Dim ziel = s.Ziel
+            Im(Of FRPfade)(Sub(d)
+                               d.TBVorlage.Text = "\b\neu.mk3"
+                               d.TSBOK.PerformClick()
+                           End Sub)
+            Klick(f.LBVorlage)
+            Assert.Equal("\b\neu.mk3 \b\neu.mk3", s.Vorlage & " " & f.TBVorlage.Text)
+            Im(Of FRPfade)(Sub(d)
+                               d.TBZiel.Text = "\c\weg.pdf"
+                               d.TSBAbbruch.PerformClick()
+                           End Sub)
+            Klick(f.LBZiel)
+            Assert.Equal(ziel & " " & ziel, s.Ziel & " " & f.TBZiel.Text)
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub AnalyseZeigtJeTestDiagrammeUndKennzahlen()
+            Dim ini = File.ReadAllText(Ordner & "trafotester.ini")
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "002_ResultAnalysis2017", "src", "Bericht.mk3"), Ordner & "Bericht.mk3", True)
+            Dim f = Oeffnen()
+            Try
+                Klick(f.DGTest, 0)
+                Klick(f.DGTest, 1)
+                Assert.Equal("2 RPT-T1 RPT-T2", f.DGTest.RowCount & " " & Rsg.TestID & " " & Rsg.TestID2)
+                f.TSBAnalyse.PerformClick()
+                Dim w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
+                Assert.Equal(2, w.Length)
+                ' Pass runs only (the window's start choice): R 5,0 5,2 4,8 5,1 4,9 in 4,5..5,5; LS 1,00..1,08 mH in 0,9..1,1.
+                Assert.Equal("5,000 0,025 158,114 mOhm 4,800 5,200 1,054 1,054 0,5270 0,5270 1,0541", Zahlen(w(0)))
+                Assert.EndsWith("1,054 0,632 0,3162 0,7379 0,6537", Zahlen(w(1)))
+                Assert.Equal(5, w(0).TCH12.Series(0).AddXY(0, 0, "", 0))
+                w(0).TSCgutschlecht.SelectedIndex = 0
+                Assert.Equal("Anzahl: 6", w(0).TSsl1.Text)
+                w(0).KAchse1.SelectedIndex = 1
+                Assert.Equal("Resultate --> [Ohm]", w(0).TCH11.Axis.Bottom.Title.Caption)
+                w(0).KAchse1.SelectedIndex = 0
+                w(0).TBTol1.Text = "20"
+                w(0).GetType.GetMethod("TBTol1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w(0), {Nothing, New KeyEventArgs(Keys.Enter)})
+                Assert.Equal(-20.0, w(0).TCH11.Axis.Bottom.Minimum)
+                w(0).TSMToleranz.PerformClick()
+                Assert.Equal("10,00", w(0).TBTol1.Text)
+                w(0).Misoll1.SelectedIndex = 3
+                w(0).AuswahlSpeichernToolStripMenuItem.PerformClick()
+                Assert.Equal("10,00|" & w(0).Misoll1.Text & "|Abweichung in %", String.Join("|", {"toleranz1", "misoll", "xachse"}.Select(Function(k) GetStringIni("franzeige", k, "", 30, Ordner & "trafotester.ini"))))
+                Oeffnend(Sub() w(0).TSBDrucken.PerformClick())
+                Dim text = Pdf(Ordner & "RSPrint.pdf")
+                Assert.Contains("Analyse: R - ", text)
+                Assert.Contains("Mittelwert: 5,1 Ohm", text)
+                Assert.True(File.Exists(Ordner & "Chart1.jpeg") And File.Exists(Ordner & "Chart2.jpeg"))
+                For Each fx In w
+                    fx.Close()
+                Next
+                ' The saved view comes back in the next window.
+                f.TSBAnalyse.PerformClick()
+                w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
+                Assert.Equal("10,00 3 0", w(0).TBTol1.Text & " " & w(0).Misoll1.SelectedIndex & " " & w(0).KAchse1.SelectedIndex)
+            Finally
+                For Each fx In Application.OpenForms.OfType(Of FRAnalyse).ToList
+                    fx.Close()
+                Next
+                f.Close()
+                File.WriteAllText(Ordner & "trafotester.ini", ini)
+            End Try
+        End Sub
+
+        Function Zahlen(w As FRAnalyse) As String
+            Return String.Join(" ", {w.TB1Mitt, w.TB1Var, w.TB1Std, w.TB1stdEh, w.TB1min, w.TB1max, w.TB1Cp, w.TB1Cpk, w.TB1Cpo, w.TB1Cpu, w.TB1Cpm}.Select(Function(b) b.Text.Trim))
+        End Function
+
+        <Fact> Public Sub AnalyseEinesTestsOhneErgebnisseMeldetEs()
+            Dim f = Oeffnen(), t = Melder()
+            Klick(f.DGTest, 0)
+            f.Btteil.PerformClick()
+            Waehle(f.CBTeil, "RPT-Q")
+            f.BTZuweis.PerformClick()
+            f.TSBAnalyse.PerformClick()
+            t.Stop()
+            Assert.Equal("Bitte mindestens einen Test wählen", Meldungen.Last)
+            For Each fx In Application.OpenForms.OfType(Of FRAnalyse).ToList
+                fx.Close()
+            Next
+            f.Close()
+        End Sub
+
+        <Fact> Public Sub InfoUndMk3Hilfe()
+            Dim f = Oeffnen(), info = ""
+            Im(Of FrInfo)(Sub(d)
+                              info = d.LBInfo.Text
+                              d.Close()
+                          End Sub)
+            f.InfoToolStripMenuItem.PerformClick()
+            Assert.Matches("^ResultAnalysis2017\r?\nVersion \d", info)
+            File.Delete(Ordner & "MK3_Seitenbeschreibungssprache.pdf")
+            Oeffnend(Sub() f.MK3HelpToolStripMenuItem.PerformClick())
+            Assert.Equal(ResultAnalysis2017.My.Resources.MK3_Seitenbeschreibungssprache, File.ReadAllBytes(Ordner & "MK3_Seitenbeschreibungssprache.pdf"))
+            f.Close()
+        End Sub
+    End Class
+
+    ''' <summary>The rules the report and analysis jobs rest on.</summary>
+    Public Class ReportRegelTests
+        <Fact> Public Sub StandartabwTeiltDurchNMinusEins()
+            Dim w As New FRAnalyse, m = GetType(FRAnalyse).GetMethod("standartabw", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim a() As Object = {New Single() {2, 4, 6}, 3.0F, 0.0F, 0.0F, 0.0}
+            m.Invoke(w, a)
+            Assert.Equal("2 4 4", String.Join(" ", a(2), a(3), a(4)))
+            a = {New Single() {7}, 1.0F, 5.0F, 5.0F, 9.0}
+            m.Invoke(w, a)
+            Assert.Equal("0 0 9", String.Join(" ", a(2), a(3), a(4)))
+            w.Dispose()
+        End Sub
+
+        <Fact> Public Sub FeldSetztKennzahlenUndKopfdatenEin()
+            Rsg.Test = 2
+            Grw(2).Mittw = 5.25 : Grw(2).Eh = "Ohm" : Grw(2).CPk = 1.5F : g.PartID = "RPT-X"
+            Assert.Equal("5,25 Ohm|1,5|RPT-X|<<UNBEKANNT>>", String.Join("|", {"<<MEAN>>", "<<cpk>>", "<<PARTID>>", "<<UNBEKANNT>>"}.Select(AddressOf Feld)))
+        End Sub
+
+        <Fact> Public Sub Mk3VorlageBefehleUndFelder()
+            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New WindowsFontResolver
+            Dim d = Path.GetTempPath
+            File.WriteAllText(d & "rpt_teil.mk3", "[fontsize=30]" & vbCrLf & "[fontbold=1]" & vbCrLf)
+            File.WriteAllText(d & "rpt.mk3", String.Join(vbCrLf, "[color=Red]", "[fontname=Arial]", "[file=rpt_teil.mk3]", "[rechteck=20,30,10,5]",
+                                                          "50,>5,Teil <<PARTID>> von <<UNITID>>!", "[bild=fehlt.jpeg,10,10]", "", "[fontsize=60]"))
+            g.PartID = "RPT-X" : g.UnitID = "U7" : g.MK3pfad = d
+            Dim t = Melder()
+            Gfx = XGraphics.FromPdfPage(New PdfDocument().AddPage, XGraphicsUnit.Millimeter)
+            MPDFprint.PDFLesmaske("rpt.mk3")
+            t.Stop()
+            Assert.Equal("10 1 255 0 Teil RPT-X von U7! 40", String.Join(" ", PD.FontSize, PD.FontBold, PD.Color.R, PD.Color.G, PD.T, PD.AY))
+            Assert.EndsWith("fehlt.jpeg nicht vorhanden", Meldungen.Last)
+        End Sub
+    End Class
+End Namespace
