@@ -50,7 +50,7 @@ Public Module PrivateProfile
                 End If
             End If
             If Path.GetDirectoryName(f) <> "" Then Directory.CreateDirectory(Path.GetDirectoryName(f))
-            File.WriteAllLines(f, l, System.Text.Encoding.Default)
+            File.WriteAllLines(f, l, New System.Text.UTF8Encoding(False))
             Return 1
         Catch ex As Exception
             Return 0
