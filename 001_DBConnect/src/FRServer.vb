@@ -588,7 +588,7 @@ Public Class FRServer
                     Case "Temperaturmessung PT1000"
                         Temp = MUPlinear.PT100(takt(i).Wert, 1000)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
-                    Case "Temperaturmessung NI100"
+                    Case "Temperaturmessung Ni100"
                         Temp = MUPlinear.NI100(takt(i).Wert, 100)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
                     Case "Temperaturmessung Ni1000"
@@ -1020,7 +1020,7 @@ Public Class FRServer
             Else
                 ' The server expects the bare program name. Example: "C:\P\ABC.atp" becomes "ABC".
                 ' A name without ".atp" returns an empty message.
-                vntGetrennt = a.FileName.Split("\")
+                vntGetrennt = a.FileName.Split("\"c, "/"c)
 
                 a.FileName = vntGetrennt(vntGetrennt.Count - 1)
                 If InStr(a.FileName, ".atp") = 0 Then GoTo lab1
