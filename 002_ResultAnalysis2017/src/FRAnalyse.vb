@@ -202,7 +202,7 @@ Public Class FRAnalyse
         DatenBank.BSTest.Filter = "testId = '" & testid.Trim & "'"
 
         DatenBank.BSResult.Filter = "testID = '" & testid.Trim & "'"
-        DatenBank.BSResult.Sort = "date"
+        DatenBank.BSResult.Sort = "Date"
         If DatenBank.BSResult.Count = 0 Then DatenBank.BSTest.Filter = "" : Exit Sub
 
         Dim x0 As DataRowView
@@ -370,7 +370,7 @@ Public Class FRAnalyse
             Grw(nr).CPo = (max - Grw(nr).Mittw) / (6 * Grw(nr).Stdabw)
             Grw(nr).CPu = (Grw(nr).Mittw - min) / (6 * Grw(nr).Stdabw)
             Grw(nr).CPi = Nothing
-            Grw(nr).CPm = (max - min) / (6 * Math.Sqrt((CDbl(Grw(nr).Stdabw) ^ 2) + CDbl((Grw(nr).Mittw - Grw(nr).Sollwert) ^ 2)))
+            Grw(nr).CPm = (max - min) / (6 * Math.Sqrt((CDbl(Grw(nr).Stdabw) ^ 2) + CDbl((Grw(nr).Mittw - Grw(nr).Sollwert / k1) ^ 2)))
         End If
         Dim mm As String = ""
         Dim x12 As New Double

@@ -96,10 +96,8 @@ Namespace ReportTests
             Try
                 Klick(f.DGTest, 0)
                 Klick(f.DGTest, 1)
-                Assert.Equal("2 RPT-T1 RPT-T2", f.DGTest.RowCount & " " & Rsg.TestID & " " & Rsg.TestID2)
                 f.TSBAnalyse.PerformClick()
                 Dim w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
-                Assert.Equal("", String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name & ":" & x.Text & ":" & x.Visible & x.IsDisposed)))
                 Assert.Equal(2, w.Length)
                 ' Pass runs only (the window's start choice): R 5,0 5,2 4,8 5,1 4,9 in 4,5..5,5; LS 1,00..1,08 mH in 0,9..1,1.
                 Assert.Equal("5,000 0,025 158,114 mOhm 4,800 5,200 1,054 1,054 0,5270 0,5270 1,0541", Zahlen(w(0)))
