@@ -158,7 +158,7 @@ Public Class FRAnalyse
     ''' Adds about 101 points of a bell curve centred on mittw to series 5, stepping from Start to
     ''' ende in hundredths of the range.
     ''' </summary>
-    Private Sub gauss(ByRef tc As AxTeeChart.AxTChart, ByVal stdabw As Single, ByVal mittw As Single, ByVal Start As Integer, ByVal ende As Integer)
+    Private Sub gauss(ByRef tc As AxTeeChart.AxTChart, ByVal stdabw As Single, ByVal mittw As Single, ByVal Start As Single, ByVal ende As Single)
         Dim Y2 As Single
         Dim x0 As Single
         x0 = mittw

@@ -92,13 +92,14 @@ Namespace ReportTests
         <Fact> Public Sub AnalyseZeigtJeTestDiagrammeUndKennzahlen()
             Dim ini = File.ReadAllText(Ordner & "trafotester.ini")
             File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "002_ResultAnalysis2017", "src", "Bericht.mk3"), Ordner & "Bericht.mk3", True)
-            Dim f = Oeffnen()
+            Dim f = Oeffnen(), t = Melder()
+            Meldungen.Clear()
             Try
                 Klick(f.DGTest, 0)
                 Klick(f.DGTest, 1)
                 f.TSBAnalyse.PerformClick()
                 Dim w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
-                Assert.Equal(2, w.Length)
+                Assert.Equal("2", w.Length & String.Join("|", Meldungen))
                 ' Pass runs only (the window's start choice): R 5,0 5,2 4,8 5,1 4,9 in 4,5..5,5; LS 1,00..1,08 mH in 0,9..1,1.
                 Assert.Equal("5,000 0,025 158,114 mOhm 4,800 5,200 1,054 1,054 0,5270 0,5270 1,0541", Zahlen(w(0)))
                 Assert.EndsWith("1,054 0,632 0,3162 0,7379 0,6537", Zahlen(w(1)))
@@ -129,6 +130,7 @@ Namespace ReportTests
                 w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
                 Assert.Equal("10,00 3 0", w(0).TBTol1.Text & " " & w(0).Misoll1.SelectedIndex & " " & w(0).KAchse1.SelectedIndex)
             Finally
+                t.Stop()
                 For Each fx In Application.OpenForms.OfType(Of FRAnalyse).ToList
                     fx.Close()
                 Next
