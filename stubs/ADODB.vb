@@ -1,6 +1,5 @@
 ' Stands in for ADODB (ActiveX Data Objects): Connection and Recordset hand on to MySql.Data.
 ' The ADO-only keys Provider and Driver are dropped from the connection string.
-Imports MySql.Data.MySqlClient
 
 Namespace ADODB
 

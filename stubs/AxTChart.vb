@@ -1,8 +1,6 @@
 ' Stands in for AxTeeChart.AxTChart, the charting ActiveX control of the analysis window.
 ' A plain control: it keeps the points it is given and draws them as lines or bars with axes,
 ' header and legend; Export.asJPEG.SaveToFile writes the same drawing as a JPEG file.
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
 
 Namespace AxTeeChart
 

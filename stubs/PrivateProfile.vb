@@ -1,6 +1,5 @@
 ' Stands in for kernel32's GetPrivateProfileString / WritePrivateProfileString (Windows INI files).
 ' Sections and keys are found without regard to case; backslashes in the path are path separators.
-Imports System.IO
 
 Public Module PrivateProfile
 

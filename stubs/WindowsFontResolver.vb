@@ -1,8 +1,6 @@
 ' Stands in for the fonts of Windows that PDFsharp finds there: maps the font families the
 ' programs and their MK3 templates ask for to TrueType files of Debian's fonts-liberation and
 ' fonts-dejavu-core below /usr/share/fonts.
-Imports System.IO
-Imports PdfSharp.Fonts
 
 Public Class WindowsFontResolver
     Implements IFontResolver

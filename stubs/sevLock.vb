@@ -1,7 +1,6 @@
 ' Stands in for sevSoft.sevLock, the licence/trial library of the analysis program.
 ' A real trial counter per AppId, kept in a small file in the user's application data folder.
 ' It never registers: no key exists, IsRegistered is always False and ReadKeyFile always refuses.
-Imports System.IO
 
 Namespace sevSoft
 

@@ -11,9 +11,6 @@
 '   Test=TR;;0.9;1.1;1.01;PASS;POS;PASS     Mnemonic;Unit;Min;Max;Result;Pass;Polarity;PolarityPass
 ' Numbers are written with a decimal point and answered in the machine's number format.
 ' Test programs are <server folder>/<name>.atp.
-Imports System.IO
-Imports System.Globalization
-Imports System.Diagnostics
 
 Namespace Server
 
