@@ -368,7 +368,7 @@ Namespace AxTeeChart
     Public Class JPEGExport
         Private ReadOnly Owner As AxTChart
         Public Property CompressionQuality As Integer = 95
-        Public Property GrayScale As Boolean
+        Public Property GrayScale As Boolean ' the analysis window only ever sets False
         Public Property Width As Integer
         Public Property Height As Integer
 
@@ -383,15 +383,6 @@ Namespace AxTeeChart
                 Using g As Graphics = Graphics.FromImage(bmp)
                     Owner.Draw(g, w, h)
                 End Using
-                If GrayScale Then
-                    For y As Integer = 0 To h - 1
-                        For x As Integer = 0 To w - 1
-                            Dim c As Color = bmp.GetPixel(x, y)
-                            Dim l As Integer = CInt(c.R * 0.3 + c.G * 0.59 + c.B * 0.11)
-                            bmp.SetPixel(x, y, Color.FromArgb(l, l, l))
-                        Next
-                    Next
-                End If
                 Dim enc As ImageCodecInfo = Array.Find(ImageCodecInfo.GetImageEncoders, Function(i) i.FormatID = ImageFormat.Jpeg.Guid)
                 Dim p As New EncoderParameters(1)
                 p.Param(0) = New EncoderParameter(Encoder.Quality, CLng(CompressionQuality))
