@@ -38,6 +38,9 @@ Namespace ResultAnalysisTests
 
         ''' <summary>Closes message boxes (keeping their texts) and answers a file dialog with name.</summary>
         Function Melder(Optional d As FileDialog = Nothing, Optional name As String = "") As Timer
+            ' Mono's dialog opens in the folder it used last; once a test has deleted that folder it shows
+            ' a message from inside the click below, which this timer then can never close.
+            If d IsNot Nothing Then d.InitialDirectory = Path.GetDirectoryName(name)
             Dim t As New Timer With {.Interval = 150}
             AddHandler t.Tick, Sub()
                                    If d IsNot Nothing AndAlso CType(GetType(FileDialog).GetField("form", NP).GetValue(d), Form).Visible Then
