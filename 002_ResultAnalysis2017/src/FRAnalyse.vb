@@ -328,6 +328,9 @@ Public Class FRAnalyse
         Next
         TSsl1.Text = MSprache.GetLingu("Anzahl") & ": " & Format(i4, "")
         standartabw(Mf, i4, Grw(nr).Stdabw, Grw(nr).varianz, Grw(nr).Mittw)
+        ' Median of the same readings: the middle one, or the mean of the two middle ones.
+        Dim sortiert() As Single = Mf.Take(i4).OrderBy(Function(v) v).ToArray
+        Grw(nr).Median = If(i4 = 0, 0, (sortiert((i4 - 1) \ 2) + sortiert(i4 \ 2)) / 2)
 
         ' The axis covers the limits and the extremes plus 3 % padding: limits 4.5/5.5 with all
         ' data inside give 4.47 to 5.53.
@@ -391,8 +394,6 @@ Public Class FRAnalyse
         TB1Cpo.Text = Format(Grw(nr).CPo, "0.0000")
         TB1Cpu.Text = Format(Grw(nr).CPu, "0.0000")
         TB1Cpm.Text = Format(Grw(nr).CPm, "0.0000")
-        ' zeigdia sets Grw(nr).Median and runs after this method, so this box shows the median
-        ' from the previous redraw.
         TB1Med.Text = Format(Grw(nr).Median, "###0.000")
         ' Clears the filter so other users of BSTest see all tests again.
         DatenBank.BSTest.Filter = ""
@@ -517,21 +518,6 @@ Public Class FRAnalyse
         anz = DatenBank.DTResult.Rows.Count
 
         d2 = anz
-
-        If (anz > 0) Then
-
-
-            ' This takes one row of DTResult in its stored order; no sorting and no pass/fail
-            ' filter is applied.
-            If (anz / 2 = anz \ 2) Then 'anzahl gerade
-                Grw(nr).Median = CSng(DatenBank.DTResult.Rows((anz \ 2))("RESULT"))
-            Else
-                Grw(nr).Median = CSng(DatenBank.DTResult.Rows((anz \ 2 + 1))("RESULT"))
-            End If
-
-        Else
-            Grw(nr).Median = 0
-        End If
 
         Checktyp = DatenBank.DRV.Item("CheckType")
 
@@ -890,7 +876,11 @@ Public Class FRAnalyse
         doc.Save(pfad)
 
         ' This opens the report with the application associated with .pdf files.
-        System.Diagnostics.Process.Start(pfad)
+        Try
+            System.Diagnostics.Process.Start(pfad)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub TBSchritt1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TBSchritt1.Click

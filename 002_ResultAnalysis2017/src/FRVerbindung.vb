@@ -319,14 +319,14 @@ Public Class FRVerbindung
             Adocon.Execute("USE " & qname & " ; ")
 
             'tabelle testid erstellen
-            Adocon.Execute("CREATE TABLE TBLVoltechTestID(testID nvarChar(25), testMnemonic nvarchar(10), TestUnits nvarchar(10), CheckType nvarchar(5), MinLimit float, MaxLimit float) ;")
+            Adocon.Execute("CREATE TABLE TBLVoltechTestID(testID nvarChar(25), testMnemonic nvarchar(10), TestUnits nvarchar(10), CheckType nvarchar(5), MinLimit double, MaxLimit double) ;")
 
             'Tabelle runid erstellen
             Adocon.Execute("CREATE TABLE TBLVoltechRunID(RunID nvarChar(25), Date datetime, Time datetime, ATUnitID nvarchar(25), PartID nvarchar(25), FixtureID varchar(25), OperatorID varchar(25), TransformerSerialNo nvarchar(25), BatchID nvarchar(25), OverallResult nvarchar(10), ProgID int);")
 
 
             'Tabelle resultde erstellen
-            Adocon.Execute("CREATE TABLE TBLVoltechResults(ResultID nvarChar(25),  RunID nvarchar(25), TestID nvarchar(25), TestNo int, OC_Comp nvarchar(5), SC_Comp nvarchar(5), Load_Comp nvarchar(5), Result float, TestStatus nvarchar(5), PassFail nvarchar(5));")
+            Adocon.Execute("CREATE TABLE TBLVoltechResults(ResultID nvarChar(25),  RunID nvarchar(25), TestID nvarchar(25), TestNo int, OC_Comp nvarchar(5), SC_Comp nvarchar(5), Load_Comp nvarchar(5), Result double, TestStatus nvarchar(5), PassFail nvarchar(5));")
 
             'Tabelle TBLVoltechATUnitID
             Adocon.Execute("CREATE TABLE TBLVoltechATUnitID(ATUnitID nvarChar(25), UnitType nvarchar(10), UnitID nvarchar(10), FirmwareID nvarchar(10));")

@@ -270,7 +270,11 @@ Partial Public Class Form1
             Dim byteArray As Byte() = My.Resources.MK3_Seitenbeschreibungssprache
             My.Computer.FileSystem.WriteAllBytes(Name, byteArray, False)
         End If
-        System.Diagnostics.Process.Start(Name)
+        Try
+            System.Diagnostics.Process.Start(Name)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
 
     End Sub
     Private Sub BrimenixDateiLesenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BrimenixDateiLesenToolStripMenuItem.Click

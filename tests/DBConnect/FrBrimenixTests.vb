@@ -41,6 +41,9 @@ Namespace DBConnectTests
             t.Stop()
             Assert.Equal(5, Anzahl("tblVoltechRunID", "DBT0003"))
             Assert.Equal(20, Anzahl("tblVoltechResults", "DBT0003"))
+            ' beide Blöcke und das zweite Schreiben finden die Tests wieder, auch bei Grenzen wie 1.000E-03 und 2.5E-05
+            Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tblVoltechTestID WHERE TestMnemonic = 'LS' AND MaxLimit = 0 AND MinLimit BETWEEN 0.00099 AND 0.00101"))
+            Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tblVoltechTestID WHERE TestMnemonic = 'ILK' AND MaxLimit BETWEEN 0.000024 AND 0.000026"))
             b.ToolStripButton1.PerformClick()
         End Sub
 

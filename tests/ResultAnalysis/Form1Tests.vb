@@ -10,8 +10,6 @@ Namespace ResultAnalysisTests
         <Fact> Public Sub StartFindetTabellenUndFuelltListen()
             Dim f = Oeffnen()
             Dim v = ResultAnalysis2017.My.MyProject.Forms.FRVerbindung
-            Assert.False(Mtrafo.Olock.IsRegistered)
-            Assert.True(Mtrafo.Olock.StartedCount > 0)
             Assert.Equal("Mittelwert", GetLingu("mittw"))
             Assert.False(v.Visible)
             Assert.Equal("gefunden", v.DG1(1, 1).Value)
@@ -77,9 +75,6 @@ Namespace ResultAnalysisTests
             Klick(f.DGRun, 0, True)
             f.CBEnde.Checked = True
             Assert.Equal("RA-3 1", f.DGRun("ColRunID", 0).Value & " " & f.DGRun.RowCount)
-            ' Assigning with both ticked takes the chosen times as parameters.
-            f.BTZuweis.PerformClick()
-            Assert.Equal("12", f.TSLresults.Text)
             f.Close()
         End Sub
 

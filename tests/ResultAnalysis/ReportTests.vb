@@ -38,14 +38,6 @@ Namespace ReportTests
             tm.Start()
             Return tm
         End Function
-
-        ''' <summary>Runs a click whose handler ends in Process.Start of a PDF (may fail on this machine).</summary>
-        Sub Oeffnend(a As Action)
-            Try
-                a()
-            Catch ex As System.ComponentModel.Win32Exception
-            End Try
-        End Sub
     End Module
 
     Public Class ReportTests
@@ -59,10 +51,10 @@ Namespace ReportTests
             s.Ziel = ziel
             f.TSBPdf.PerformClick()
             Dim text = Pdf(ziel)
-            For Each k In {"Part: RPT-P", "Datum: 10-05-2024", "Anzahl: 6", "Pass: 5", "Fail: 1", "001 R +Ohm", "002 LS +µH", "Max +1100,0000"}
+            For Each k In {"Part: RPT-P", "Datum: 10-05-2024", "Anzahl: 6", "Pass: 5", "Fail: 1", "001 R +Ohm", "002 LS +mH", "Max +1,1000"}
                 Assert.Matches(k, text)
             Next
-            Assert.Matches("\n *6 +FAIL +5,6000 +FAIL +950,0000 +PASS", text)
+            Assert.Matches("\n *6 +FAIL +5,6000 +FAIL +0,9500 +PASS", text)
             Assert.Contains("595 x 842", Pdf(ziel, "pdfinfo"))
             f.TSBPdfquer.PerformClick()
             Assert.Contains("842 x 595", Pdf(ziel, "pdfinfo"))
@@ -103,9 +95,10 @@ Namespace ReportTests
                 ' Pass runs only (the window's start choice): R 5,0 5,2 4,8 5,1 4,9 in 4,5..5,5; LS 1,00..1,08 mH in 0,9..1,1.
                 Assert.Equal("5,000 0,025 158,114 mOhm 4,800 5,200 1,054 1,054 0,5270 0,5270 1,0541", Zahlen(w(0)))
                 Assert.EndsWith("1,054 0,632 0,3162 0,7379 0,6537", Zahlen(w(1)))
-                Assert.Equal(5, w(0).TCH12.Series(0).AddXY(0, 0, "", 0))
+                ' Median of the pass runs, then of all six (mean of the two middle ones).
+                Assert.Equal("5,000", w(0).TB1Med.Text)
                 w(0).TSCgutschlecht.SelectedIndex = 0
-                Assert.Equal("Anzahl: 6", w(0).TSsl1.Text)
+                Assert.Equal("Anzahl: 6 5,050", w(0).TSsl1.Text & " " & w(0).TB1Med.Text)
                 w(0).KAchse1.SelectedIndex = 1
                 Assert.Equal("Resultate --> [Ohm]", w(0).TCH11.Axis.Bottom.Title.Caption)
                 w(0).KAchse1.SelectedIndex = 0
@@ -117,7 +110,9 @@ Namespace ReportTests
                 w(0).Misoll1.SelectedIndex = 3
                 w(0).AuswahlSpeichernToolStripMenuItem.PerformClick()
                 Assert.Equal("10,00|" & w(0).Misoll1.Text & "|Abweichung in %", String.Join("|", {"toleranz1", "misoll", "xachse"}.Select(Function(k) GetStringIni("franzeige", k, "", 30, Ordner & "trafotester.ini"))))
-                Oeffnend(Sub() w(0).TSBDrucken.PerformClick())
+                File.Delete(Ordner & "RSPrint.pdf")
+                w(0).TSBDrucken.PerformClick()
+                Assert.True(w(0).Visible)
                 Dim text = Pdf(Ordner & "RSPrint.pdf")
                 Assert.Contains("Analyse: R - ", text)
                 Assert.Contains("Mittelwert: 5,1 Ohm", text)
@@ -167,8 +162,11 @@ Namespace ReportTests
             f.InfoToolStripMenuItem.PerformClick()
             Assert.Matches("^ResultAnalysis2017\r?\nVersion \d", info)
             File.Delete(Ordner & "MK3_Seitenbeschreibungssprache.pdf")
-            Oeffnend(Sub() f.MK3HelpToolStripMenuItem.PerformClick())
+            Dim t = Melder()
+            f.MK3HelpToolStripMenuItem.PerformClick()
+            t.Stop()
             Assert.Equal(ResultAnalysis2017.My.Resources.MK3_Seitenbeschreibungssprache, File.ReadAllBytes(Ordner & "MK3_Seitenbeschreibungssprache.pdf"))
+            Assert.True(f.Visible)
             f.Close()
         End Sub
     End Class
