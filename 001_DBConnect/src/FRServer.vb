@@ -178,6 +178,7 @@ Public Class FRServer
                 SerialPortS.Open()
             Catch ex As Exception
                 MsgBox(ex.Message)
+                Exit Sub
             End Try
             Try
                 SerialPortE.Open()
@@ -217,7 +218,7 @@ Public Class FRServer
         Timer1.Enabled = True
 
         If InStr(a.scanneranschluss, "Com") <> 0 Then
-            SerialPortE.Open()
+            If SerialPortE.IsOpen = False Then SerialPortE.Open()
             GroupBox1.Visible = True
             GroupBox2.Visible = True
         ElseIf a.scanneranschluss = "keiner" Then
@@ -330,7 +331,7 @@ Public Class FRServer
                 ' Ablauf 1 asks for the next serial number scan. The scanned text is moved into
                 ' the grid and TextBox1 is cleared for the next part.
                 Ablauf = 1
-                DG1(0, 10).Value = TextBox1.Text
+                DG1(1, 10).Value = TextBox1.Text
                 TextBox1.Text = ""
 
             End If
@@ -764,10 +765,10 @@ Public Class FRServer
                 rs.AW = Asc(Mid(X, 5, 1))
                 rs.ATEndeZ = Asc(Mid(X, 6, 1))
                 ' AW2 is derived from the received AW and the current ServEndeZ and wrapped into
-                ' one byte by subtracting 256 once. Example: AW 100 and ServEndeZ 20 give
-                ' 100+144+20 = 264, and 264-256 = 8.
+                ' one byte modulo 256. Example: AW 100 and ServEndeZ 20 give 100+144+20 = 264,
+                ' and 264 Mod 256 = 8.
                 rs.AW2 = rs.AW + 144 + rs.ServEndeZ
-                If rs.AW2 > 255 Then rs.AW2 = rs.AW2 - 256
+                rs.AW2 = rs.AW2 Mod 256
 
                 If TNr = 0 Then TNr = 1
 
@@ -782,9 +783,9 @@ Public Class FRServer
 
                 If X > "" Then
                     Data = X.Split(",")
-                    ' Feld(0) is the third comma field cut at the first CR. Most header messages
-                    ' take their value from it.
-                    If Data.Length > 1 Then Feld = Split(Data(2), vbCr)
+                    ' Feld(0) is the third comma field cut at the first CR, empty when the frame has
+                    ' no third field. Most header messages take their value from it.
+                    Feld = Split(If(Data.Length > 2, Data(2), ""), vbCr)
 
                     Select Case Data(0)
                         Case "A_LIST_TEST_S"
@@ -907,6 +908,7 @@ Public Class FRServer
                         ' frame is built, because the frame carries the value from before the
                         ' increment.
                         rs.ServEndeZ += 1
+                        If (rs.ServEndeZ = 256) Then rs.ServEndeZ = 0
                         SerialPortS.Write(bb, 0, 22)
                         gd.neu_grund = True
                         an = False
@@ -932,9 +934,10 @@ Public Class FRServer
         bb(5) = &H1
         bb(6) = 193
         bb(12) = 10
-        bb(13) = rs.ServEndeZ + 41
+        bb(13) = (rs.ServEndeZ + 41) Mod 256
 
         rs.ServEndeZ += 1
+        If (rs.ServEndeZ = 256) Then rs.ServEndeZ = 0
 
         SerialPortS.Write(bb, 0, 14)
 
@@ -981,10 +984,11 @@ Public Class FRServer
 
         If a.ComDireckt = True Then       'Programm wird direkt an die ATA übertragen
 
-            s = Chr(&H23) + "231" + Chr(rs.ServEndeZ) + Chr(&H1) + Chr(193) + "S_REQ_LOAD_PROG_A, " + gd.PartID + vbLf + Chr(rs.ServEndeZ + 41)
+            s = Chr(&H23) + "231" + Chr(rs.ServEndeZ) + Chr(&H1) + Chr(193) + "S_REQ_LOAD_PROG_A, " + gd.PartID + vbLf + Chr((rs.ServEndeZ + 41) Mod 256)
             bb = Txos.GetBytes(s)
 
             rs.ServEndeZ += 1
+            If (rs.ServEndeZ = 256) Then rs.ServEndeZ = 0
             SerialPortS.Write(bb, 0, s.Length)
         Else
             Antwort = LoadProgToAT("")
@@ -1011,7 +1015,7 @@ Public Class FRServer
             OpenFileDialog1.InitialDirectory = a.ServPfad
             OpenFileDialog1.Filter = "Voltech Prüfprogramm [*.atp]|*.atp"
             a.FileName = OpenFileDialog1.FileName
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
 
             a.FileName = OpenFileDialog1.FileName
             If a.FileName = "" Then
@@ -1102,7 +1106,7 @@ lab1:
             OpenFileDialog1.FilterIndex = 1
             OpenFileDialog1.FileName = ""
             OpenFileDialog1.RestoreDirectory = True
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Filename = OpenFileDialog1.FileName
         End If
         DG2.Rows.Clear()
@@ -1226,14 +1230,14 @@ lab1:
                     Case 1
                         If t > "" Then
                             gd.Part = t
-                            DG1(0, 7).Value = t
+                            DG1(1, 7).Value = t
                             ' Only the first non-empty line of the section is taken. Funktion -1
                             ' ignores the rest until the next section header.
                             Funktion = -1
                         End If
 
                     Case 2
-                        If t > "" Then gd.FixtureID = t : DG1(0, 8).Value = t : Funktion = -1
+                        If t > "" Then gd.FixtureID = t : DG1(1, 8).Value = t : Funktion = -1
 
                     Case 6
                         z = z + 1
@@ -1608,11 +1612,11 @@ lab1:
         OpenFileDialog1.InitialDirectory = a.ServPfad
         OpenFileDialog1.Filter = My.Resources.Resource1.voltechp + "[*.atp]|*.atp"
         a.FileName = OpenFileDialog1.FileName
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
 
         a.FileName = OpenFileDialog1.FileName
-        ' "OpenFileDialog1" is the FileName set in the designer, which is still there when the
-        ' first dialog is cancelled.
+        ' "OpenFileDialog1" is the FileName set in the designer. A cancelled dialog leaves an
+        ' empty name.
         If a.FileName = "OpenFileDialog1" Then Exit Sub
         If a.FileName = "" Then Exit Sub
         Dim vntGetrennt() As String = a.FileName.Split("\")

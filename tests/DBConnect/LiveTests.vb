@@ -22,13 +22,14 @@ Namespace LiveTests
                                    Next
                                    If dlg IsNot Nothing AndAlso CType(GetType(FileDialog).GetField("form", fl).GetValue(dlg), Form).Visible Then
                                        CType(GetType(FileDialog).GetField("fileNameComboBox", fl).GetValue(dlg), ComboBox).Text = datei
-                                       CType(GetType(FileDialog).GetField("openSaveButton", fl).GetValue(dlg), Button).PerformClick()
+                                       CType(GetType(FileDialog).GetField(If(datei Is Nothing, "cancelButton", "openSaveButton"), fl).GetValue(dlg), Button).PerformClick()
                                        dlg = Nothing
                                    End If
                                End Sub
             t.Start()
         End Sub
 
+        ''' <summary>name Nothing: der Dialog wird abgebrochen.</summary>
         Sub Waehle(d As FileDialog, name As String)
             dlg = d : datei = name
         End Sub
@@ -104,6 +105,11 @@ Namespace LiveTests
                 Assert.Equal(DBConnect.My.Resources.Resource1.programm & " LIVE-P1 " & DBConnect.My.Resources.Resource1.intester, f.TSL3.Text)
                 f.TSTest.PerformClick()
                 Assert.Single(u.Meldungen)
+                ' abgebrochene Wahl lädt das zuvor gewählte Programm nicht noch einmal
+                f.TSL3.Text = ""
+                u.Waehle(f.OpenFileDialog1, Nothing)
+                f.TSProgramm.PerformClick()
+                Assert.Equal("", f.TSL3.Text)
                 Assert.Equal("FEHLT   PROGRAM DOES NOT EXIST", f.LoadProgToAT("FEHLT"))
             End Using
         End Sub
