@@ -57,7 +57,7 @@ Module MPDFprint
                 Dim w() As String
                 w = T.Split("=")
                 ' The 1-based position of "=" is also the 0-based index of the first argument
-                ' character, so it serves as the Substring start for rechteck.
+                ' character, so it serves as the Substring start for rechteck and endtext.
                 Ap(0) = InStr(1, T, "=")
                 c.Befehl = w(0).Substring(1, w(0).Length - 1)
                 Dim wt() As String
@@ -121,16 +121,16 @@ Module MPDFprint
                         ' A leading ">" makes the value an offset added to the current position,
                         ' and "<" one subtracted from it. Anything else is an absolute value.
                         If t3(0).Substring(0, 1) = ">" Then
-                            PD.Ax = Val(t3(0).Substring(2)) + PD.Ax
+                            PD.Ax = Val(t3(0).Substring(1)) + PD.Ax
                         ElseIf t3(0).Substring(0, 1) = "<" Then
-                            PD.Ax = P.Ax - Val(t3(0).Substring(2))
+                            PD.Ax = PD.Ax - Val(t3(0).Substring(1))
                         Else
                             PD.Ax = CSng(t3(0))
                         End If
                         If t3(1).Substring(0, 1) = ">" Then
-                            PD.AY = Val(t3(1).Substring(2)) + PD.AY
+                            PD.AY = Val(t3(1).Substring(1)) + PD.AY
                         ElseIf t3(1).Substring(0, 1) = "<" Then
-                            PD.AY = PD.AY - Val(t3(1).Substring(2))
+                            PD.AY = PD.AY - Val(t3(1).Substring(1))
                         Else
                             PD.AY = CSng(t3(1))
                         End If
@@ -144,9 +144,9 @@ Module MPDFprint
                         Dim linie As String = w(1)
                         t3 = linie.Split(",")
                         If t3(0).Substring(0, 1) = ">" Then
-                            PD.Ax = Val(t3(0).Substring(2)) + PD.Ax
+                            PD.Ax = Val(t3(0).Substring(1)) + PD.Ax
                         ElseIf t3(0).Substring(0, 1) = "<" Then
-                            PD.Ax = PD.Ax - Val(t3(0).Substring(2))
+                            PD.Ax = PD.Ax - Val(t3(0).Substring(1))
                         Else
                             PD.Ax = Val(t3(0))
                         End If
@@ -179,9 +179,8 @@ Module MPDFprint
                         X2 = PD.AX2
                         y2 = PD.AY2
                     Case "endtext"
-                        ' Text is drawn from the 12th character of the command line on, using a
-                        ' fixed brown brush.
-                        Gfx.DrawString(T.Substring(11).ToString, PD.Font, XBrushes.Brown, PD.Ax, PD.Ay)
+                        ' Text is drawn from the character after "=" on, using a fixed brown brush.
+                        Gfx.DrawString(T.Substring(Ap(0)).ToString, PD.Font, XBrushes.Brown, PD.Ax, PD.Ay)
                 End Select
             Else
                 ' The pieces are cleared so that field text from the previous line cannot carry
@@ -196,14 +195,14 @@ Module MPDFprint
                 If t3(0).Substring(0, 1) = ">" Then
                     PD.Ax = Val(t3(0).Substring(1)) + PD.Ax
                 ElseIf t3(0).Substring(0, 1) = "<" Then
-                    PD.Ax = 10 - Val(t3(0).Substring(2))
+                    PD.Ax = PD.Ax - Val(t3(0).Substring(1))
                 Else
                     PD.Ax = Val(t3(0))
                 End If
                 If t3(1).Substring(0, 1) = ">" Then
                     PD.AY = Val(t3(1).Substring(1)) + PD.AY
                 ElseIf t3(1).Substring(0, 1) = "<" Then
-                    PD.AY = PD.AY - Val(t3(1).Substring(2))
+                    PD.AY = PD.AY - Val(t3(1).Substring(1))
                 Else
                     PD.AY = Val(t3(1))
                 End If
@@ -258,17 +257,17 @@ Module MPDFprint
     ''' width.
     ''' </summary>
     Public Sub RechtEck(ByVal x1 As String, y1 As String, B As Single, h As Single)
-        If x1.Substring(1, 1) = ">" Then
-            PD.Ax = Val(x1.Substring(2)) + PD.Ax
-        ElseIf x1.Substring(1, 1) = "<" Then
-            PD.Ax = P.Ax - Val(x1.Substring(2))
+        If x1.Substring(0, 1) = ">" Then
+            PD.Ax = Val(x1.Substring(1)) + PD.Ax
+        ElseIf x1.Substring(0, 1) = "<" Then
+            PD.Ax = PD.Ax - Val(x1.Substring(1))
         Else
             PD.Ax = CSng(x1)
         End If
         If y1.Substring(0, 1) = ">" Then
-            PD.AY = Val(y1.Substring(2)) + PD.AY
+            PD.AY = Val(y1.Substring(1)) + PD.AY
         ElseIf y1.Substring(0, 1) = "<" Then
-            PD.AY = PD.AY - Val(y1.Substring(2))
+            PD.AY = PD.AY - Val(y1.Substring(1))
         Else
             PD.AY = CSng(y1)
         End If
@@ -282,33 +281,33 @@ Module MPDFprint
 
     End Sub
     Public Sub Line(ByVal x1 As String, y1 As String, x2 As String, y2 As String)
-        If x2.Substring(1, 1) = ">" Then
-            PD.AX2 = Val(x2.Substring(2)) + PD.Ax
+        If x2.Substring(0, 1) = ">" Then
+            PD.AX2 = Val(x2.Substring(1)) + PD.Ax
 
-        ElseIf x2.Substring(1, 1) = "<" Then
-            PD.AX2 = P.Ax - Val(x2.Substring(2))
+        ElseIf x2.Substring(0, 1) = "<" Then
+            PD.AX2 = PD.Ax - Val(x2.Substring(1))
         Else
             PD.AX2 = CSng(x2)
         End If
         If y2.Substring(0, 1) = ">" Then
-            PD.AY2 = Val(y2.Substring(2)) + PD.Ay
+            PD.AY2 = Val(y2.Substring(1)) + PD.Ay
         ElseIf y2.Substring(0, 1) = "<" Then
-            PD.AY2 = PD.Ay - Val(y2.Substring(2))
+            PD.AY2 = PD.Ay - Val(y2.Substring(1))
         Else
             PD.AY2 = CSng(y2)
         End If
-        If x1.Substring(1, 1) = ">" Then
-            PD.Ax = Val(x1.Substring(2)) + PD.Ax
-        ElseIf x1.Substring(1, 1) = "<" Then
-            PD.Ax = P.Ax - Val(x1.Substring(2))
+        If x1.Substring(0, 1) = ">" Then
+            PD.Ax = Val(x1.Substring(1)) + PD.Ax
+        ElseIf x1.Substring(0, 1) = "<" Then
+            PD.Ax = PD.Ax - Val(x1.Substring(1))
         Else
             PD.Ax = CSng(x1)
         End If
         If y1.Substring(0, 1) = ">" Then
-            PD.Ay = Val(y1.Substring(2)) + PD.Ay
+            PD.Ay = Val(y1.Substring(1)) + PD.Ay
 
         ElseIf y1.Substring(0, 1) = "<" Then
-            PD.Ay = PD.Ay - Val(y1.Substring(2))
+            PD.Ay = PD.Ay - Val(y1.Substring(1))
         Else
             PD.Ay = CSng(y1)
         End If

@@ -113,8 +113,10 @@ Module MPrint
         ' Every call, including an included [file], resets the font to Arial 12. The fontname,
         ' FontSize, FontBold, colour and cursor values in P carry over, so after an include
         ' returns the font stays Arial 12 until a font command rebuilds it.
+        If P.Font IsNot Nothing Then P.Font.Dispose()
         P.Font = New Font("Arial", 12)
         ' Peek returns -1 at end of file, which ends the loop.
+        Try
         While r.Peek > 0
             Line = r.ReadLine()
             ' Every line needs at least one character, because an empty line makes Substring
@@ -139,6 +141,7 @@ Module MPrint
                         Dim bild As Image
                         bild = Drawing.Image.FromFile(P.Bild)
                         e.Graphics.DrawImage(bild, New Rectangle(P.AX, P.AY, P.w, P.H))
+                        bild.Dispose()
                         P.AX += P.w
                         P.AY += P.H
                     Case "file"
@@ -151,10 +154,11 @@ Module MPrint
                         ' draws nothing visible.
                         P.Color = Color.FromName(Line.Substring(par(0), Line.Length - par(0) - 1))
                     Case "fontname"
-                        ' A size of 0 is replaced by 10, so a font can be built before any
-                        ' fontsize line.
+                        ' A size of 0 is replaced by 10 here and in fontbold, so a font can be
+                        ' built before any fontsize line.
                         If P.FontSize = 0 Then P.FontSize = 10
                         P.fontname = Line.Substring(par(0), Line.Length - par(0) - 1)
+                        P.Font.Dispose()
                         If P.FontBold = 1 Then
                             P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
                         Else
@@ -162,6 +166,7 @@ Module MPrint
                         End If
                     Case "fontsize"
                         P.FontSize = CInt(Line.Substring(par(0), Line.Length - par(0) - 1))
+                        P.Font.Dispose()
                         If P.FontBold = 1 Then
                             P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
                         Else
@@ -170,6 +175,8 @@ Module MPrint
                     Case "fontbold"
                         P.FontBold = CInt(Line.Substring(par(0), Line.Length - par(0) - 1))
                         ' Only the value 1 selects bold, and any other number gives regular.
+                        If P.FontSize = 0 Then P.FontSize = 10
+                        P.Font.Dispose()
                         If P.FontBold = 1 Then
                             P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
                         Else
@@ -184,20 +191,20 @@ Module MPrint
                         Dim Stift As Pen
                         par2 = Line.Substring(par(0), Line.Length - par(0) - 1)
                         t = par2.Split(","c)
-                        ' In rectangles the relative marker is the second character of x and y,
-                        ' and the number starts at the third. A field without a marker is
-                        ' absolute. Val reads the leading number and yields 0 when there is none.
-                        If t(0).Substring(1, 1) = ">" Then
-                            P.AX = CType(Val(t(0).Substring(2)) + P.AX, Integer)
-                        ElseIf t(0).Substring(1, 1) = "<" Then
-                            P.AX = CType(P.AX - Val(t(0).Substring(2)), Integer)
+                        ' A relative marker is the first character of x or y, and the number
+                        ' follows it. A field without a marker is absolute. Val reads the leading
+                        ' number and yields 0 when there is none.
+                        If t(0).Substring(0, 1) = ">" Then
+                            P.AX = CType(Val(t(0).Substring(1)) + P.AX, Integer)
+                        ElseIf t(0).Substring(0, 1) = "<" Then
+                            P.AX = CType(P.AX - Val(t(0).Substring(1)), Integer)
                         Else
                             P.AX = CInt(Val(t(0)))
                         End If
-                        If t(1).Substring(1, 1) = ">" Then
-                            P.AY = CType(Val(t(1).Substring(2)) + P.AY, Integer)
-                        ElseIf t(1).Substring(1, 1) = "<" Then
-                            P.AY = CType(P.AY - Val(t(1).Substring(2)), Integer)
+                        If t(1).Substring(0, 1) = ">" Then
+                            P.AY = CType(Val(t(1).Substring(1)) + P.AY, Integer)
+                        ElseIf t(1).Substring(0, 1) = "<" Then
+                            P.AY = CType(P.AY - Val(t(1).Substring(1)), Integer)
                         Else
                             P.AY = CType(Val(t(1)), Integer)
                         End If
@@ -206,6 +213,7 @@ Module MPrint
                         P.H = CInt(Val(t(3)))
                         Stift = New Pen(P.Color, P.DrawWidth)
                         e.Graphics.DrawRectangle(Stift, New Rectangle(P.AX, P.AY, P.w, P.H))
+                        Stift.Dispose()
                         ' The cursor ends at the bottom-right corner, as after an image.
                         P.AX += P.w
                         P.AY += P.H
@@ -214,12 +222,11 @@ Module MPrint
                         Dim Stift As Pen
                         par2 = Line.Substring(par(0), Line.Length - par(0) - 1)
                         t = par2.Split(","c)
-                        ' For the start x the number starts at the third character, and for the
-                        ' other three fields at the second.
+                        ' In all four fields the number starts at the second character.
                         If t(0).Substring(0, 1) = ">" Then
-                            P.AX = CType(Val(t(0).Substring(2)) + P.AX, Integer)
+                            P.AX = CType(Val(t(0).Substring(1)) + P.AX, Integer)
                         ElseIf t(0).Substring(0, 1) = "<" Then
-                            P.AX = CType(P.AX - Val(t(0).Substring(2)), Integer)
+                            P.AX = CType(P.AX - Val(t(0).Substring(1)), Integer)
                         Else
                             P.AX = CInt(Val(t(0)))
                         End If
@@ -232,7 +239,7 @@ Module MPrint
                         End If
                         If t(2).Substring(0, 1) = ">" Then
                             ' Relative end coordinates are measured from the start point just
-                            ' computed. With the cursor at (100,50), the fields ">>20", "5", ">30"
+                            ' computed. With the cursor at (100,50), the fields ">20", "5", ">30"
                             ' and ">0" give a line from (120,5) to (150,5).
                             P.AX2 = CType(Val(t(2).Substring(1)) + P.AX, Integer)
                         ElseIf t(2).Substring(0, 1) = "<" Then
@@ -249,14 +256,14 @@ Module MPrint
                         End If
                         Stift = New Pen(P.Color, P.DrawWidth)
                         e.Graphics.DrawLine(Stift, P.AX, P.AY, P.AX2, P.AY2)
+                        Stift.Dispose()
                         ' The end point becomes the cursor, so consecutive lines chain.
                         P.AX = P.AX2
                         P.AY = P.AY2
                     Case "endtext"
                         ' x1 and y1 are never assigned, so this text is drawn at 0,0 in brown
-                        ' Arial 10 regardless of P. The first 11 characters of the line are
-                        ' skipped.
-                        e.Graphics.DrawString(Line.Substring(11).ToString, fontDraw, Brushes.Brown, x1, y1)
+                        ' Arial 10 regardless of P. The text runs from after "=" to before "]".
+                        e.Graphics.DrawString(Line.Substring(par(0), Line.Length - par(0) - 1).ToString, fontDraw, Brushes.Brown, x1, y1)
                     Case "format"
                         Dim lines() As String
                         lines = Line.Split(";"c)
@@ -276,16 +283,15 @@ Module MPrint
                 If t(0).Substring(0, 1) = ">" Then
                     P.AX = CType(Val(t(0).Substring(1)) + P.AX, Integer)
                 ElseIf t(0).Substring(0, 1) = "<" Then
-                    ' "<" on x measures from the left margin, not from the cursor, and the number
-                    ' starts at the third character.
-                    P.AX = CType(e.MarginBounds.Left - Val(t(0).Substring(2)), Integer)
+                    ' "<" on x measures from the left margin, not from the cursor.
+                    P.AX = CType(e.MarginBounds.Left - Val(t(0).Substring(1)), Integer)
                 Else
                     P.AX = CInt(Val(t(0)))
                 End If
                 If t(1).Substring(0, 1) = ">" Then
                     P.AY = CType(Val(t(1).Substring(1)) + P.AY, Integer)
                 ElseIf t(1).Substring(0, 1) = "<" Then
-                    P.AY = CType(P.AY - Val(t(1).Substring(2)), Integer)
+                    P.AY = CType(P.AY - Val(t(1).Substring(1)), Integer)
                 Else
                     P.AY = CInt(Val(t(1)))
                 End If
@@ -322,13 +328,18 @@ Module MPrint
                 Dim siz As New SizeF
                 Dim brush As New System.Drawing.SolidBrush(P.Color)
                 e.Graphics.DrawString(P.T, P.Font, brush, P.AX, P.AY)
+                brush.Dispose()
                 siz = e.Graphics.MeasureString(P.T, P.Font)
                 ' Only x advances. MeasureString includes GDI+ padding, so continued text starts
                 ' slightly after the visible end.
                 P.AX = CInt(P.AX + siz.Width)
             End If
         End While
-        r.Close()
+        Finally
+            r.Close()
+            fontDraw.Dispose()
+            fontDrawM.Dispose()
+        End Try
     End Sub
 
     Public Function Feld(ByVal Text As String) As String

@@ -198,11 +198,18 @@ Namespace ReportTests
                                                           "50,>5,Teil <<PARTID>> von <<UNITID>>!", "[bild=fehlt.jpeg,10,10]", "", "[fontsize=60]"))
             g.PartID = "RPT-X" : g.UnitID = "U7" : g.MK3pfad = d
             Dim t = Melder()
-            Gfx = XGraphics.FromPdfPage(New PdfDocument().AddPage, XGraphicsUnit.Millimeter)
+            Dim doc As New PdfDocument
+            Gfx = XGraphics.FromPdfPage(doc.AddPage, XGraphicsUnit.Millimeter)
             MPDFprint.PDFLesmaske("rpt.mk3")
             t.Stop()
             Assert.Equal("10 1 255 0 Teil RPT-X von U7! 40", String.Join(" ", PD.FontSize, PD.FontBold, PD.Color.R, PD.Color.G, PD.T, PD.AY))
             Assert.EndsWith("fehlt.jpeg nicht vorhanden", Meldungen.Last)
+            ' Offsets: ">n" adds n to the position, "<n" takes it off; endtext draws the text after "=".
+            File.WriteAllText(d & "rpt_rel.mk3", String.Join(vbCrLf, "[rechteck=20,30,10,5]", "[rechteck=<12,>15,10,5]", "[linie=>15,>5,>10,>0]", "<17,<10,", "[endtext=Ende gut]"))
+            MPDFprint.PDFLesmaske("rpt_rel.mk3")
+            Assert.Equal("26 50", PD.AX & " " & PD.AY)
+            doc.Save(d & "rpt.pdf")
+            Assert.Contains("Ende gut", Pdf(d & "rpt.pdf"))
         End Sub
     End Class
 End Namespace
