@@ -178,7 +178,7 @@ Module DatenBank
                 ' before DBauf runs.
                 DASpMy = New MySql.Data.MySqlClient.MySqlDataAdapter("SELECT * FROM sprache", SPSTRING)
                 DASpMy.Fill(DS, "DT_sprache")  'Quelle,SQLText  ,table name in Dataset
-                CBSpMy = New MySql.Data.MySqlClient.MySqlCommandBuilder(DARunMy) 'Build Command für DataAdapter
+                CBSpMy = New MySql.Data.MySqlClient.MySqlCommandBuilder(DASpMy) 'Build Command für DataAdapter
                 DTSp = DS.Tables("DT_sprache") 'Def. Datatable Name=table Name in Dataset
                 BSSp = New BindingSource
                 BSSp.DataSource = DS.Tables("DT_Sprache")
@@ -204,7 +204,7 @@ Module DatenBank
             Try
                 DASp = New OleDb.OleDbDataAdapter("SELECT * FROM sprache", SPSTRING)
                 DASp.Fill(DS, "DT_sprache")  'Quelle,SQLText  ,table name in Dataset
-                CBSp = New OleDb.OleDbCommandBuilder(DARun) 'Build Command für DataAdapter
+                CBSp = New OleDb.OleDbCommandBuilder(DASp) 'Build Command für DataAdapter
                 DTSp = DS.Tables("DT_sprache") 'Def. Datatable Name=table Name in Dataset
                 BSSp = New BindingSource
                 BSSp.DataSource = DS.Tables("DT_Sprache")

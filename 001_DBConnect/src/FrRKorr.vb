@@ -28,7 +28,7 @@ Public Class FrRKorr
             OpenFileDialog1.Filter = "*.rtk|*.rtk"
             OpenFileDialog1.FileName = "*.rtk"
             OpenFileDialog1.InitialDirectory = Mtrafo.a.ServPfad
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             FN = OpenFileDialog1.FileName
         Else
             FN = Mtrafo.a.ServPfad + FN1
@@ -51,7 +51,7 @@ Public Class FrRKorr
                 ' The extra row is the grid's new-entry row, so 3 sections give RowCount 4.
                 DGV1.RowCount = i + 1
                 DGV1.Item(0, i - 1).Value = KK
-                DGV1.Item(1, i - 1).Value = Grw(KK).TKFunk
+                DGV1.Item(1, i - 1).Value = If(Column4.Items.Contains(Grw(KK).TKFunk), Grw(KK).TKFunk, Nothing)
                 DGV1.Item(2, i - 1).Value = Grw(KK).TKmin.ToString
                 DGV1.Item(3, i - 1).Value = Grw(KK).TKmax.ToString
                 DGV1.Item(4, i - 1).Value = Grw(KK).TKalpha.ToString
@@ -70,13 +70,12 @@ Public Class FrRKorr
             WriteStringIni("allg", "Anzahl", CStr(AFN1), FN)
             For i As Integer = 1 To AFN1
                 Schl = "K" + CStr(i)
-                ' The channel, min, max and alpha cells must hold a value, since ToString is
-                ' called on them.
-                WriteStringIni(Schl, "kanal", DGV1.Item(0, i - 1).Value.ToString, FN)
+                ' An empty cell leaves its key out, so loading gives the key's default.
+                WriteStringIni(Schl, "kanal", If(DGV1.Item(0, i - 1).FormattedValue <> "", DGV1.Item(0, i - 1).Value.ToString, Nothing), FN)
                 WriteStringIni(Schl, "Funk", CStr(DGV1.Item(1, i - 1).Value), FN)
-                WriteStringIni(Schl, "min", DGV1.Item(2, i - 1).Value.ToString, FN)
-                WriteStringIni(Schl, "max", DGV1.Item(3, i - 1).Value.ToString, FN)
-                WriteStringIni(Schl, "alpha", DGV1.Item(4, i - 1).Value.ToString, FN)
+                WriteStringIni(Schl, "min", If(DGV1.Item(2, i - 1).FormattedValue <> "", DGV1.Item(2, i - 1).Value.ToString, Nothing), FN)
+                WriteStringIni(Schl, "max", If(DGV1.Item(3, i - 1).FormattedValue <> "", DGV1.Item(3, i - 1).Value.ToString, Nothing), FN)
+                WriteStringIni(Schl, "alpha", If(DGV1.Item(4, i - 1).FormattedValue <> "", DGV1.Item(4, i - 1).Value.ToString, Nothing), FN)
             Next
         End If
         Me.Close()

@@ -12,7 +12,7 @@ Public Class Frlösch
     ''' </summary>
     Dim Gerät As String
     ''' <summary>
-    ''' Opened on load and shared by every command until TSBEnde closes it.
+    ''' Opened on load and shared by every command until TSBEnde or the closing form closes it.
     ''' </summary>
     Dim con As OleDb.OleDbConnection
     Private Sub Frlösch_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -39,9 +39,10 @@ Public Class Frlösch
             ' Wenn Gerät ausgewählt 
             Gerät = geraetnr(ComboBox1.SelectedIndex)
             command.Connection = con
+            command.Parameters.AddWithValue("@ATUnitID", Gerät)
             Dim strSQL As String
             strSQL = "SELECT tblVoltechRunID.PartID, tblVoltechRunID.BatchID, tblVoltechRunID.ATUnitID "
-            strSQL = strSQL + " FROM tblVoltechRunID GROUP BY tblVoltechRunID.PartID, tblVoltechRunID.BatchID, tblVoltechRunID.ATUnitID;"
+            strSQL = strSQL + " FROM tblVoltechRunID WHERE tblVoltechRunID.ATUnitID = ? GROUP BY tblVoltechRunID.PartID, tblVoltechRunID.BatchID, tblVoltechRunID.ATUnitID;"
             command.CommandText = strSQL
             reader = command.ExecuteReader
             LV1.Items.Clear()
@@ -64,6 +65,9 @@ Public Class Frlösch
         con.Close()
         con = Nothing
         Me.Close()
+    End Sub
+    Private Sub Frlösch_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If con IsNot Nothing Then con.Close()
     End Sub
 
     Private Sub TSBAlleDatenDerGerätes_Click(sender As Object, e As EventArgs) Handles TSBAlleDatenDerGerätes.Click
@@ -92,7 +96,7 @@ Public Class Frlösch
         Dim strSQL As String
         Dim Auftrag, h2 As String
         Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
-        h2 = ComboBox1.Text
+        h2 = Gerät
         If LV1.FocusedItem Is Nothing Then Exit Sub
         ' SubItems(1) is the BatchID column filled in the selection handler.
         Auftrag = LV1.FocusedItem.SubItems(1).Text

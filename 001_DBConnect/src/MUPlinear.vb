@@ -65,8 +65,8 @@ Friend Module MUPlinear
 				NTC = 0.0F : Exit Function
 		End Select
 
-		' R is in ohms here, while NTC2 takes kilohms.
-		NTC = CSng(93.14734 + -34.840495 * Math.Log(R) + 2.423125 * Math.Log(R) ^ 2)
+		' R is in ohms, the coefficients take kilohms, as in NTC2.
+		NTC = CSng(93.14734 + -34.840495 * Math.Log(R / 1000.0F) + 2.423125 * Math.Log(R / 1000.0F) ^ 2)
 
 		Return NTC
 

@@ -260,11 +260,11 @@ Module Mtrafo
         ElseIf TA < 1.0E-09 Then
             Faktor = 1.0E+12
             WEh = "p" & Eh
-            Ausg = Format$(T * Faktor, "###0.000 p")
+            Ausg = Format$(T * Faktor, "###0.000 ")
         ElseIf TA < 0.000001 Then
             Faktor = 1.0E+09
             WEh = "n" & Eh
-            Ausg = Format$(T * Faktor, "###0.000 n")
+            Ausg = Format$(T * Faktor, "###0.000 ")
         ElseIf TA < 0.001 Then
             Faktor = 1000000.0
             WEh = "µ" & Eh
@@ -476,6 +476,7 @@ Module Mtrafo
         Else
             sql = sql & "));"
         End If
+        If Not IsNothing(DTVerteil) Then DTVerteil.Rows.Clear()
         DAVerteil = New OleDb.OleDbDataAdapter(sql, CONNSTRING)
         DAVerteil.SelectCommand.Parameters.AddWithValue("@batchid", If(Rsg.BatchID, ""))
         DAVerteil.SelectCommand.Parameters.AddWithValue("@partid", If(Rsg.PartID, ""))

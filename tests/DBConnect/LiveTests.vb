@@ -142,9 +142,30 @@ Namespace LiveTests
                 u.Waehle(k.OpenFileDialog1, u.Ordner & "K.rtk")
                 k.TSLaden.PerformClick()
                 Assert.Equal({"9", "Temperaturmessung PT1000", "20", "30", "0,00393"}, Enumerable.Range(0, 5).Select(Function(c) CStr(k.DGV1(c, 0).Value)))
+                ' Laden abbrechen behält die geladene Datei
+                Using t As New Timer With {.Interval = 100}
+                    Dim fl = BindingFlags.NonPublic Or BindingFlags.Instance
+                    AddHandler t.Tick, Sub() If CType(GetType(FileDialog).GetField("form", fl).GetValue(k.OpenFileDialog1), Form).Visible Then CType(GetType(FileDialog).GetField("cancelButton", fl).GetValue(k.OpenFileDialog1), Button).PerformClick()
+                    t.Start()
+                    k.TSLaden.PerformClick()
+                End Using
+                Assert.Equal("K.rtk", k.TextBox1.Text)
                 k.DGV1(3, 0).Value = "35"
+                ' Min geleert und eine neue Zeile nur mit Kanal: leere Zellen laden mit ihrem Vorgabewert
+                Dim tippe = Sub(c As Integer, r As Integer, s As String)
+                                k.DGV1.CurrentCell = k.DGV1(c, r)
+                                k.DGV1.BeginEdit(False)
+                                k.DGV1.EditingControl.Text = s
+                                k.DGV1.EndEdit()
+                            End Sub
+                tippe(2, 0, "")
+                tippe(0, 1, "5")
                 k.TSÜber.PerformClick()
                 Assert.Equal("35", DBConnect.inidatei.GetStringIni("K1", "max", "", 10, u.Ordner & "K.rtk"))
+                Using k2 As New DBConnect.FrRKorr
+                    k2.RTKLaden("K.rtk")
+                    Assert.Equal({"9", "Temperaturmessung PT1000", "0", "35", "0,00393", "5", Nothing, "0", "0", "0,00393"}, {0, 1}.SelectMany(Function(r) Enumerable.Range(0, 5).Select(Function(c) CStr(k2.DGV1(c, r).Value))))
+                End Using
             End Using
         End Sub
 
