@@ -13,9 +13,9 @@ Public Class FRVerbindung
         VerbZeiKetAnzeigen()
         If vbzkAuto Then
             ' gefunden adds one bit per table found (results 1, ATUnitID 2, RunID 4, TestID 8,
-            ' ProgID 16). It reaches 15 from the first four tables alone (1+2+4+8), so TBLProgID
-            ' is not needed for the form to hide itself.
-            If Not gefunden < 15 Then Timer1.Enabled = True
+            ' ProgID 16). The form hides itself once the first four tables are all there; TBLProgID
+            ' is not needed for that.
+            If (gefunden And 15) = 15 Then Timer1.Enabled = True
         End If
     End Sub
 
@@ -222,10 +222,12 @@ Public Class FRVerbindung
         DG1.Item(0, 3).Value = "TBLVoltechresults"
         DG1.Item(0, 4).Value = "TBLProgID"
         Dim dt As DataTable = A31.GetSchema("Tables")
+        A31.Close()
         For i = 0 To 4
             DG1.Item(1, i).Value = "--"
         Next i
         Dim tmp As String = ""
+        gefunden = 0
         For i = 0 To dt.Rows.Count - 1
             tmp = dt.Rows(i).Item("Table_Name")
             Select Case tmp.ToLower
@@ -291,6 +293,8 @@ Public Class FRVerbindung
         'Sub neue Datenverbindung erstellen
         Dim a31 As ADODB.Connection
         a31 = New ADODB.Connection
+        ' A new connection brings no string; the profile stays as it is then.
+        If a31.ConnectionString = "" Then Exit Sub
         ConStr(g.AktKonf) = (a31.ConnectionString)
         ' The type is set before VerbZeiKetAnzeigen so that the combo box shows SQL Server.
         g.SQL(g.AktKonf) = 1
@@ -300,18 +304,17 @@ Public Class FRVerbindung
     End Sub
     Private Sub NeueMysqlDatenbankToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeueMysqlDatenbankToolStripMenuItem.Click
         Dim mdb As String = InputBox("Name der Datenbank")
-        ErstelleMysqlDB(mdb)
-        MsgBox("Datenbank " & mdb & " erzeugt")
+        If ErstelleMysqlDB(mdb) Then MsgBox("Datenbank " & mdb & " erzeugt")
         VerbZeiKetAnzeigen()
     End Sub
-    Private Sub ErstelleMysqlDB(dbname As String)
+    Private Function ErstelleMysqlDB(dbname As String) As Boolean
         Dim s1 As String
         Try
             ' Embedded backticks are doubled, so the name a`b becomes `a``b`.
             Dim qname As String = "`" & Replace(dbname, "`", "``") & "`"
             s1 = "CREATE DATABASE " & (qname) & " ;"
             Adocon.Open(ConStr(g.AktKonf))
-            ' Any failure skips the remaining statements without a message. ConStr and g.dbname
+            ' Any failure skips the remaining statements and shows its message. ConStr and g.dbname
             ' change only if every statement ran.
             Adocon.Execute(s1)
             Adocon.Close()
@@ -337,11 +340,12 @@ Public Class FRVerbindung
             Adocon.Execute("USE " & qname & "; ")
             ConStr(g.AktKonf) = Adocon.ConnectionString
             g.dbname = dbname
+            ErstelleMysqlDB = True
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
-    End Sub
+    End Function
     Private Sub NeueMSToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeueMSToolStripMenuItem.Click
         Dim mdb As String = InputBox("Name der Datenbank")
         ErstelleSQLDB(mdb)
@@ -420,7 +424,7 @@ Public Class FRVerbindung
                 If TBDriver.Text > "" Then c1 += ("Driver=" & TBDriver.Text & "; ")
                 If TBSecurity1.Text > "" Then c1 += ("Persist Security Info=" & TBSecurity1.Text & ";")
 
-                c1 += "Server=" & TBServer1.Text & ";"
+                If g.SQL(g.AktKonf) <> 0 Then c1 += "Server=" & TBServer1.Text & ";"
                 If TBLogin1.Text > "" Then c1 += ("UID=" & TBLogin1.Text & ";")
                 c2 = c1
                 If TBPassword1.Text > "" Then
@@ -431,8 +435,8 @@ Public Class FRVerbindung
                 ' and 3 only distinguish Access (0) from everything else.
                 Select Case g.SQL(g.AktKonf)
                     Case 0 ' Access
-                        c1 += ("myDatabase=" & TBDatabase1.Text)
-                        c2 += ("myDatabase=" & TBDatabase1.Text)
+                        c1 += ("Data Source=" & TBDatabase1.Text)
+                        c2 += ("Data Source=" & TBDatabase1.Text)
                     Case 1 'Sql
                         c1 += ("Initial Catalog=" & TBDatabase1.Text)
                         c2 += ("Initial Catalog=" & TBDatabase1.Text)
@@ -447,7 +451,7 @@ Public Class FRVerbindung
                 If TBIntegrated2.Text > "" Then c1 += ("Integrated Security =" & TBIntegrated2.Text & ";")
                 If TBDriver2.Text > "" Then c1 += ("Driver =" & TBDriver2.Text & "; ")
                 If TBSecurity2.Text > "" Then c1 += ("Persist Security Info =" & TBSecurity2.Text & ";")
-                c1 += "Server=" & TBServer2.Text & ";"
+                If g.SQL(g.AktKonf) <> 0 Then c1 += "Server=" & TBServer2.Text & ";"
                 If TBLogin2.Text > "" Then c1 += ("UID=" & TBLogin2.Text & ";")
                 c2 = c1
                 If TBPassword2.Text > "" Then
@@ -455,8 +459,8 @@ Public Class FRVerbindung
                     c2 += ("Pwd=*****" & ";")
                 End If
                 If g.SQL(g.AktKonf) = 0 Then
-                    c1 += ("myDatabase=" & TBDatabase2.Text)
-                    c2 += ("myDatabase=" & TBDatabase2.Text)
+                    c1 += ("Data Source=" & TBDatabase2.Text)
+                    c2 += ("Data Source=" & TBDatabase2.Text)
                 Else
                     c1 += ("Initial Catalog =" & TBDatabase2.Text)
                     c2 += ("Initial Catalog =" & TBDatabase2.Text)
@@ -467,7 +471,7 @@ Public Class FRVerbindung
                 If TBDriver3.Text > "" Then c1 += ("Driver =" & TBDriver3.Text & "; ")
                 If TBIntegrated3.Text > "" Then c1 += ("Integrated Security =" & TBIntegrated3.Text & "; ")
                 If TBSecurity3.Text > "" Then c1 += ("Persist Security Info =" & TBSecurity3.Text & "; ")
-                c1 += ("Server=" & TBServer3.Text & "; ")
+                If g.SQL(g.AktKonf) <> 0 Then c1 += ("Server=" & TBServer3.Text & "; ")
                 If TBLogin3.Text > "" Then c1 += ("UID=" & TBLogin3.Text & "; ")
                 c2 = c1
                 If TBPassword3.Text > "" Then
@@ -475,8 +479,8 @@ Public Class FRVerbindung
                     c2 += ("Pwd=*****" & ";")
                 End If
                 If g.SQL(g.AktKonf) = 0 Then
-                    c1 += ("myDatabase=" & TBDatabase3.Text)
-                    c2 += ("myDatabase=" & TBDatabase3.Text)
+                    c1 += ("Data Source=" & TBDatabase3.Text)
+                    c2 += ("Data Source=" & TBDatabase3.Text)
                 Else
                     c1 += ("Initial Catalog =" & TBDatabase3.Text)
                     c2 += ("Initial Catalog =" & TBDatabase3.Text)

@@ -108,28 +108,29 @@ Partial Public Class Form1
         ' new expression.
         If Not IsNothing(Mtrafo.R.F.Unit) Then
             If Mtrafo.R.F.Unit <> "" Then
-                FString = "ATUnitID = '" & Mtrafo.R.F.Unit & "' and"
+                FString = "ATUnitID = " & If(DatenBank.Mys, "@Unit", "?") & " and"
             Else
                 FString = ""
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Part) Then
             If Mtrafo.R.F.Part <> "" Then
-                FString = FString & " PartID = '" & Mtrafo.R.F.Part.Trim & "' and"
+                FString = FString & " PartID = " & If(DatenBank.Mys, "@Part", "?") & " and"
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Batch) Then
             If Mtrafo.R.F.Batch <> "" Then
-                FString = FString & " BatchID = '" & Mtrafo.R.F.Batch & "' and"
+                FString = FString & " BatchID = " & If(DatenBank.Mys, "@Batch", "?") & " and"
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Oper) Then
             If Mtrafo.R.F.Oper <> "" Then
-                FString = FString & " OperatorID = '" & Mtrafo.R.F.Oper & "' and"
+                FString = FString & " OperatorID = " & If(DatenBank.Mys, "@Oper", "?") & " and"
             End If
         End If
-        ' This strips the trailing "and". For example, Unit "U1" and Part "P7" give "ATUnitID =
-        ' 'U1' and PartID = 'P7' and", which becomes "ATUnitID = 'U1' and PartID = 'P7' ".
+        ' This strips the trailing "and". For example, Unit and Part on MySQL give "ATUnitID =
+        ' @Unit and PartID = @Part and", which becomes "ATUnitID = @Unit and PartID = @Part ".
+        ' BTZuweis_Click binds the values in this order.
         If Microsoft.VisualBasic.Right(FString, 3) = "and" Then FString = FString.Substring(0, FString.Length - 3)
 
     End Sub

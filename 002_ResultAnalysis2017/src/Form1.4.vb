@@ -51,6 +51,10 @@ Partial Public Class Form1
             DaRun = New OleDb.OleDbDataAdapter(Auswahl, CONNSTRING)
             CBRun = New OleDb.OleDbCommandBuilder(DaRun)
         End If
+        If R.F.Unit > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Unit", R.F.Unit)
+        If R.F.Part > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Part", R.F.Part.Trim)
+        If R.F.Batch > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Batch", R.F.Batch)
+        If R.F.Oper > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Oper", R.F.Oper)
         DaRun.Fill(DS, "DT_tblvoltechrunid")
         DTRun = DS.Tables("DT_tblvoltechrunid")
         BSRun2 = New BindingSource
@@ -67,8 +71,9 @@ Partial Public Class Form1
             Exit Sub
         End If
         DGRun.Refresh()
-        DTPStart.Value = DGRun.Item("Coldate", 0).Value
-        DTPEnd.Value = DGRun.Item("Coldate", DGRun.RowCount - 1).Value
+        ' A ticked start or end keeps the time the user chose; the queries below filter on it.
+        If Not CBStart.Checked Then DTPStart.Value = DGRun.Item("Coldate", 0).Value
+        If Not CBEnde.Checked Then DTPEnd.Value = DGRun.Item("Coldate", DGRun.RowCount - 1).Value
         Dim vSQLtest As String
         Dim TestWerte As New List(Of Object)
         ' With a batch, the batch id joins the DISTINCT columns, so a test appears once per batch
@@ -316,8 +321,8 @@ Partial Public Class Form1
         pdfDrucken(0)
     End Sub
     ''' <summary>
-    ''' Builds the limits report. The first page takes up to 8 tests in portrait (Format 0) or up to
-    ''' 13 in landscape. Every later page takes all remaining tests.
+    ''' Builds the limits report. Each page takes up to 8 tests in portrait (Format 0) or up to 13 in
+    ''' landscape. All runs of one block of tests are printed before the next block starts.
     ''' </summary>
     Private Sub pdfDrucken(Format As Integer)
         'Format 0 = PORTRAIT,1 = LANDSCAPE
@@ -358,12 +363,13 @@ Partial Public Class Form1
             PD.Brush = XBrushes.Black
             DatenKopfSchreiben(AStart, AEnd)
             wFisrt = DatenSchreiben(Wsec, AStart, AEnd)
-            ' Once the first page is done, the rest of the tests go onto one further page. Setting
-            ' wFisrt to 1 forces that extra pass. On the last pass, wFisrt comes from
-            ' DatenSchreiben.
-            If AEnd < AEnde Then
+            ' Once all runs of a block are printed, the next block of tests starts again at the
+            ' first run. Setting wFisrt to 1 forces that extra pass. On the last pass, wFisrt comes
+            ' from DatenSchreiben.
+            If wFisrt = 0 AndAlso AEnd < AEnde Then
                 AStart = AEnd + 1
-                AEnd = AEnde
+                AEnd = Math.Min(AEnd + If(Format = 0, 8, 13), AEnde)
+                Wsec = 0
                 wFisrt = 1
             End If
             Dim vlg As String = My.Settings.Vorlage

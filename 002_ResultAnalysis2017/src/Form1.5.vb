@@ -177,7 +177,7 @@ Partial Public Class Form1
                 ElseIf Count = 3 Then
                     Rsg.TestID3 = DGTest("CTestid", i).Value
                     Rsg.TestNr3 = DGTest("CTestNo", i).Value
-                    g.TestNr2 = i
+                    g.TestNr3 = i
                 ElseIf Count = 4 Then
                     Rsg.TestID4 = DGTest("CTestid", i).Value
                     Rsg.TestNr4 = DGTest("CTestNo", i).Value

@@ -75,6 +75,10 @@ Namespace ResultAnalysisTests
             Klick(f.DGRun, 0, True)
             f.CBEnde.Checked = True
             Assert.Equal("RA-3 1", f.DGRun("ColRunID", 0).Value & " " & f.DGRun.RowCount)
+            ' Assigning again keeps the chosen times, and the results are those of RA-3 alone.
+            f.BTZuweis.PerformClick()
+            Assert.Equal(#3/5/2024 10:00:00 AM#, f.DTPStart.Value)
+            Assert.Equal("3", f.TSLresults.Text)
             f.Close()
         End Sub
 

@@ -24,9 +24,9 @@ Namespace ResultAnalysisTests
             Dim f = Oeffnen()
             Waehle(f.CBGerät, "AT3600-RA01")
             Waehle(f.CBTeil, "RA-P1")
-            Assert.Equal("ATUnitID = 'RA-AT1' and PartID = 'RA-P1' ", FString(f))
+            Assert.Equal("ATUnitID = @Unit and PartID = @Part ", FString(f))
             f.BTgerät.PerformClick()
-            Assert.Equal(" PartID = 'RA-P1' ", FString(f))
+            Assert.Equal(" PartID = @Part ", FString(f))
             f.Close()
         End Sub
 

@@ -58,6 +58,23 @@ Namespace ReportTests
             Assert.Contains("595 x 842", Pdf(ziel, "pdfinfo"))
             f.TSBPdfquer.PerformClick()
             Assert.Contains("842 x 595", Pdf(ziel, "pdfinfo"))
+            ' 18 tests and 75 runs in portrait: three blocks of up to 8 tests, each on two pages (70 runs fit on one).
+            Using c As New MySqlConnection(ConStr(1))
+                c.Open()
+                Dim k As New MySqlCommand("INSERT INTO tblVoltechTestID VALUES " & String.Join(",", Enumerable.Range(1, 18).Select(Function(j) $"('RPT-V{j}','R','Ohm','R',4.5,5.5)")) &
+                    "; INSERT INTO tblVoltechRunID VALUES " & String.Join(",", Enumerable.Range(1, 75).Select(Function(r) $"('RPT-V{r}','2024-06-01 08:00:00','2024-06-01 08:00:00','RPT-AT','RPT-V','RPT-F','RPT-Olga','N','RPT-B','PASS',0)")) &
+                    "; INSERT INTO tblVoltechResults VALUES " & String.Join(",", From r In Enumerable.Range(1, 75), j In Enumerable.Range(1, 18) Select $"('RPT-V{r}-{j}','RPT-V{r}','RPT-V{j}',{j},'','','',5,'0','PASS')"), c)
+                k.ExecuteNonQuery()
+                f.Btteil.PerformClick()
+                Waehle(f.CBTeil, "RPT-V")
+                f.BTZuweis.PerformClick()
+                f.TSBPdf.PerformClick()
+                k.CommandText = "DELETE FROM tblVoltechResults WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechRunID WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechTestID WHERE TestID LIKE 'RPT-V%'"
+                k.ExecuteNonQuery()
+            End Using
+            text = Pdf(ziel)
+            Assert.Matches("Pages: +6\n", Pdf(ziel, "pdfinfo"))
+            Assert.Equal("3 3 2", System.Text.RegularExpressions.Regex.Matches(text, "(?m)^ *1 +PASS +5,0000").Count & " " & System.Text.RegularExpressions.Regex.Matches(text, "(?m)^ *71 +PASS +5,0000").Count & " " & System.Text.RegularExpressions.Regex.Matches(text, "018 R").Count)
             t.Stop()
             f.Close()
         End Sub
