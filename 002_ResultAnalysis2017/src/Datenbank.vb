@@ -86,14 +86,17 @@ Module DatenBank
                 DR.Item("CheckType") = Xtest.Checktyp
                 DR.Item("MinLimit") = Xtest.MinLimit
                 DR.Item("MaxLimit") = Xtest.MaxLimit
-                ' The row is added before Update. If Update throws, the row stays in DTTest as
-                ' Added, and the next Update on this table sends it again.
+                ' The row is added before Update. If Update throws, the Catch takes it out again, so
+                ' the next Update on this table does not send it again.
                 DTTest.Rows.Add(DR)
                 ' Late-bound call: it runs the INSERT built by the command builder that DBauf
                 ' attached to whichever adapter DAtest holds.
                 DAtest.Update(DS, "DT_tblvoltechTestID")
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' Not saved: the pending row is dropped and abbruch tells the caller, as in DBauf.
+            If DR?.RowState = DataRowState.Added Then DR.RejectChanges()
+            Mtrafo.g.abbruch = True
         End Try
         Exit Sub
     End Sub
@@ -110,6 +113,8 @@ Module DatenBank
                 DAUnit.Update(DS, "DT_tblVoltechATUnitID")
         Catch ex As Exception
             MsgBox(ex.Message)
+            If DR?.RowState = DataRowState.Added Then DR.RejectChanges()
+            Mtrafo.g.abbruch = True
         End Try
     End Sub
 
@@ -130,6 +135,8 @@ Module DatenBank
                 DAresult.Update(DS, "DT_tblVoltechResults")
         Catch ex As Exception
             MsgBox(ex.Message)
+            If DR?.RowState = DataRowState.Added Then DR.RejectChanges()
+            Mtrafo.g.abbruch = True
         End Try
         Exit Sub
     End Sub
@@ -151,6 +158,8 @@ Module DatenBank
             DaRun.Update(DS.Tables("DT_tblvoltechrunid"))
         Catch ex As Exception
             MsgBox(ex.Message)
+            If DR?.RowState = DataRowState.Added Then DR.RejectChanges()
+            Mtrafo.g.abbruch = True
         End Try
     End Sub
 
@@ -180,6 +189,7 @@ Module DatenBank
             ' This Open only checks that the database can be reached. The adapters below get
             ' CONNSTRING and open their own connections for Fill.
             db.Open()
+            db.Close()
         Catch ex As Exception
             MsgBox("keine Verbindung ")
             ' Exits before any adapter or table is created, so callers must check abbruch before

@@ -39,16 +39,17 @@ Public Class FRAnalyse
         TSCgutschlecht.Items.Add(MSprache.GetLingu("gutschl"))
         TSCgutschlecht.Items.Add(MSprache.GetLingu("ngut"))
         TSCgutschlecht.Items.Add(MSprache.GetLingu("nschlecht"))
-        a.NurGut = inidatei.GetStringIni("franzeige", "gutschlecht", "0", 5, a.IniDatei)
+        ' Without a saved value the window starts with pass runs only (1).
+        a.NurGut = inidatei.GetStringIni("franzeige", "gutschlecht", "1", 5, a.IniDatei)
 
         If a.NurGut = -1 Then
             ' Setting SelectedIndex raises TSCgutschlecht_SelectedIndexChanged, which sets
             ' a.NurGut again from the index and redraws both charts.
-            TSCgutschlecht.SelectedIndex = 0
-        ElseIf a.NurGut = 0 Then
-            TSCgutschlecht.SelectedIndex = 1
-        Else
             TSCgutschlecht.SelectedIndex = 2
+        ElseIf a.NurGut = 0 Then
+            TSCgutschlecht.SelectedIndex = 0
+        Else
+            TSCgutschlecht.SelectedIndex = 1
         End If
         Geladen = True
         Gestartet = True
@@ -162,6 +163,8 @@ Public Class FRAnalyse
         Dim Y2 As Single
         Dim x0 As Single
         x0 = mittw
+        ' Equal bounds (a centre of zero) would give step 0, which never ends the loop.
+        If ende = Start Then Exit Sub
         For i As Double = Start To ende Step (ende - Start) / 100
             Y2 = CSng(1 / System.Math.Sqrt(2 * System.Math.PI * stdabw) * System.Math.Exp(-((i - x0) ^ 2) / (2 * stdabw ^ 2)))
             tc.Series(5).AddXY(i, Y2, "", tc.Series(5).Color)
@@ -300,6 +303,9 @@ Public Class FRAnalyse
 
             If g.Tempkorr Then
                 If Rsg.TempNr <> 0 Then
+                    ' lt is the temperature this run's temperature test measured, else g.TM.
+                    Dim tr() As DataRow = DatenBank.DTResult.Select("RunID = '" & x9("RunID") & "' AND TestID = '" & Rsg.TempID & "'")
+                    lt = If(tr.Length > 0, PT100(tr(0)("Result"), 100), g.TM)
                     res = res * TKorr(lt, g.TK - lt, g.Alpha)
                 Else
                     If Trim(Grw(nr).Eh) = "Ohm" Then
@@ -405,7 +411,7 @@ Public Class FRAnalyse
         Dim difflim As Boolean
         Dim anz&
         Dim Mittelwert#
-        Dim mfeld(64000) As Single
+        Dim mfeld(200001) As Single
         Dim units$, mnemonic$, min$, max$
         Dim test1$ = ""
         Dim testid$ = ""
@@ -484,8 +490,9 @@ Public Class FRAnalyse
                 toleranz = (Grw(nr).Sollwert - min) / Grw(nr).Sollwert * 100
             End If
         Else
-            'Sollwert ist null..verwende minimum
-            toleranz = (Grw(nr).Sollwert - min) / Grw(nr).Sollwert * 100
+            ' With a nominal of zero the limits give no percentage: the box's tolerance stays, or
+            ' the window's default 5 when it gives none.
+            If CSng(toleranz) <= 0 Then toleranz = "5"
         End If
         prozdefault = CSng(toleranz)
         ' schritt is the number of bins: it becomes 100 when not positive and is capped at 1000,
@@ -609,15 +616,15 @@ Public Class FRAnalyse
         For i = 0 To DatenBank.BSResult.Count - 1
             DatenBank.DRV = DatenBank.BSResult.Item(i)
 
-            If a.NurGut And DatenBank.DRV("OverallResult") = "FAIL" Then
+            ' The same rows as in zeig_m_dia: 1 drops FAIL rows, -1 drops PASS rows.
+            If a.NurGut = 1 And DatenBank.DRV("OverallResult").toupper = "FAIL" Then
+                Continue For
+            ElseIf a.NurGut = -1 And DatenBank.DRV("OverallResult").toupper = "PASS" Then
                 Continue For
             End If
 
-            Dim res As Single = DatenBank.DRV("Result")
-
-            If g.Tempkorr Then
-                res = res * TKorr(g.TM, g.TK - g.TM, g.Alpha)
-            End If
+            ' Mf holds these rows' results as zeig_m_dia kept them, converted and corrected.
+            Dim res As Single = Mf(i2)
 
             i2 = i2 + 1
 
@@ -902,8 +909,9 @@ Public Class FRAnalyse
 
 
     Private Sub TSMToleranz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSMToleranz.Click
-        ' Sets the tolerance from the limits of slot 1: limits 4.5/5.5 give "10.00".
-        TBTol1.Text = Format((Grw(1).Sollwert - Grw(1).MinLimit) / Grw(1).Sollwert * 100, "0.00")
+        ' Sets the tolerance from the limits of slot 1: limits 4.5/5.5 give "10.00". A nominal of
+        ' zero gives no percentage, so the box then keeps its tolerance.
+        If Grw(1).Sollwert <> 0 Then TBTol1.Text = Format((Grw(1).Sollwert - Grw(1).MinLimit) / Grw(1).Sollwert * 100, "0.00")
 
         mneu_Click(sender, e)
     End Sub

@@ -54,10 +54,10 @@ Partial Public Class Form1
             inidatei.WriteStringIni("allg", "dbpfad", DBDatei, a.IniDatei)     '   vorhandene DB
 
             g.SQL(g.AktKonf) = 0                                  ' Config SQL nicht aktiv
-            inidatei.WriteStringIni("allg", "sql", "0", a.IniDatei)
+            inidatei.WriteStringIni("allg", "sql1", "0", a.IniDatei)
 
             ConStr(g.AktKonf) = "PROVIDER=Microsoft.jet.oledb.4.0;Data Source=" & DBDatei
-            inidatei.WriteStringIni("allg", "constr", ConStr(g.AktKonf), a.IniDatei)   '   Connection speichern
+            inidatei.WriteStringIni("allg", "constr1", ConStr(g.AktKonf), a.IniDatei)   '   Connection speichern
 
         Else
             '    Einstellungen aus der Konfigurations - ini Datei lesen------------------------------------------------------------------------------------------
@@ -273,13 +273,14 @@ Partial Public Class Form1
         BSUnit.DataSource = DTUnit
 
         CBGerät.Items.Clear()
+        ReDim UnitT1(BSUnit.Count), UnitT2(BSUnit.Count), UnitT3(BSUnit.Count)
 
         For i = 0 To BSUnit.Count - 1
             If IsDBNull(BSUnit(i)("UNITID")) Then
             Else
                 If BSUnit(i)("UNITID") > "" Then
                     ' The arrays are indexed by binding row, so rows with an empty UnitID leave
-                    ' gaps. Indexes 0 to 200 are available.
+                    ' gaps. They are sized to the rows above.
                     UnitT1(i) = BSUnit(i)("ATUnitID")
                     ' Trimmed type and id are joined for display, so "X1 " and "042" give
                     ' "X1-042". UnitT3 keeps the same pair separated by ";".

@@ -54,9 +54,9 @@ Module MSprache
     Public Function GetLingu(ByVal t As String) As String 'mit sprache.txt
         Dim i As Integer = IndexOf(TranslationKeys, t, 0)
         If i >= 0 Then
-            ' Only the exact setting "de-DE" selects German here. An unknown key comes back
+            ' A German setting ("de" or "de-DE") selects German. An unknown key comes back
             ' unchanged.
-            If My.Settings.Sprache = "de-DE" Then Return TranslationTexts(1, i) Else Return TranslationTexts(2, i)
+            If My.Settings.Sprache Like "de*" Then Return TranslationTexts(1, i) Else Return TranslationTexts(2, i)
         Else
             Return t
         End If
@@ -66,8 +66,8 @@ Module MSprache
     Public Function MyRes(ByVal Schluessel As String) As String
         Dim i As Integer = IndexOf(TranslationKeys, Schluessel, 0)
         If i >= 0 Then
-            ' Here only the exact setting "de" selects German.
-            If My.Settings.Sprache = "de" Then Return TranslationTexts(1, i) Else Return TranslationTexts(2, i)
+            ' As in GetLingu, a German setting selects German.
+            If My.Settings.Sprache Like "de*" Then Return TranslationTexts(1, i) Else Return TranslationTexts(2, i)
         Else
             Return Schluessel
         End If

@@ -11,11 +11,64 @@ Namespace ResultAnalysisTests
             Dim f = Oeffnen()
             Dim v = ResultAnalysis2017.My.MyProject.Forms.FRVerbindung
             Assert.Equal("Mittelwert", GetLingu("mittw"))
+            ' German is German in the setting's long and short form, for both look-ups.
+            Dim s = ResultAnalysis2017.My.MySettings.Default, sprache = s.Sprache
+            Try
+                s.Sprache = "de"
+                Assert.Equal("Mittelwert Mittelwert Widerstand [Ohm]", GetLingu("mittw") & " " & MyRes("mittw") & " " & holmesart("R", "Ohm"))
+                s.Sprache = "de-DE"
+                Assert.Equal("Mittelwert", MyRes("mittw"))
+            Finally
+                s.Sprache = sprache
+            End Try
             Assert.False(v.Visible)
             Assert.Equal("gefunden", v.DG1(1, 1).Value)
             Assert.Equal("AT3600-RA01,ATi-RA02|RA-P1,RA-P2|RA-B1,RA-B2,RA-B3|RA-Anna,RA-Bernd",
                          String.Join("|", {Liste(f.CBGerät), Liste(f.CBTeil), Liste(f.CBAuftrag), Liste(f.CBPrüfer)}))
             f.Close()
+        End Sub
+
+        <Fact> Public Sub ErsterStartSchreibtDasProfilFuerDieNaechsten()
+            Const Ini = "/usr/share/TALSAVEX/trafotester.ini"
+            Dim alt = File.ReadAllText(Ini), t = Melder()
+            ' The profiles dialog, shown as no profile opens, is closed as a user does.
+            AddHandler t.Tick, Sub()
+                                   For Each d In Application.OpenForms.OfType(Of FRVerbindung).Where(Function(x) x.Visible).ToList
+                                       d.Close()
+                                   Next
+                               End Sub
+            Try
+                File.WriteAllText(Ini, "[allg]" & vbLf)
+                ' Mono has no OleDb, so this start ends where it opens the Access file; the profile
+                ' the next start reads (sql1, constr1) is written by then.
+                Dim f As New Form1
+                f.Show()
+                f.Close()
+                Assert.Equal("0|PROVIDER=Microsoft.jet.oledb.4.0;Data Source=", GetStringIni("allg", "sql1", "", 3, Ini) & "|" & Left(GetStringIni("allg", "constr1", "", 300, Ini), 45))
+            Finally
+                t.Stop()
+                File.WriteAllText(Ini, alt)
+            End Try
+        End Sub
+
+        <Fact> Public Sub StartMitMehrAls201Geraeten()
+            Oeffnen().Close()
+            Dim k As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO tblVoltechATUnitID SELECT CONCAT('RA-U',seq),'AT3600',CONCAT('RAU',seq),'1.0' FROM seq_1_to_202;" &
+                "INSERT INTO tblVoltechRunID SELECT CONCAT('RA-U',seq),'2024-03-09 08:00:00','2024-03-09 08:00:00',CONCAT('RA-U',seq),'RA-P3','RA-F1','RA-Anna','S','RA-B4','PASS',0 FROM seq_1_to_202",
+                New MySql.Data.MySqlClient.MySqlConnection(ConStr(1)))
+            k.Connection.Open()
+            Try
+                k.ExecuteNonQuery()
+                Dim f As New Form1
+                f.Show()
+                Waehle(f.CBGerät, "AT3600-RAU202")
+                Assert.Equal("Unit=AT3600-RAU202 RA-U202", f.LBUnit.Text & " " & Mtrafo.R.F.Unit)
+                f.Close()
+            Finally
+                k.CommandText = "DELETE FROM tblVoltechRunID WHERE RunID LIKE 'RA-U%'; DELETE FROM tblVoltechATUnitID WHERE ATUnitID LIKE 'RA-U%'"
+                k.ExecuteNonQuery()
+                k.Connection.Close()
+            End Try
         End Sub
 
         <Fact> Public Sub AuswahlEngtEinUndZuruecksetzenLoest()

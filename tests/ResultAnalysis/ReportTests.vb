@@ -105,6 +105,10 @@ Namespace ReportTests
                 w(0).TBTol1.Text = "20"
                 w(0).GetType.GetMethod("TBTol1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w(0), {Nothing, New KeyEventArgs(Keys.Enter)})
                 Assert.Equal(-20.0, w(0).TCH11.Axis.Bottom.Minimum)
+                ' Fail runs only: the histogram counts the one fail run (within the 20 %), as the value chart does.
+                w(0).TSCgutschlecht.SelectedIndex = 2
+                Assert.Equal("Anzahl: 1 1", w(0).TSsl1.Text & " " & Balken(w(0).TCH11))
+                w(0).TSCgutschlecht.SelectedIndex = 0
                 w(0).TSMToleranz.PerformClick()
                 Assert.Equal("10,00", w(0).TBTol1.Text)
                 w(0).Misoll1.SelectedIndex = 3
@@ -120,10 +124,11 @@ Namespace ReportTests
                 For Each fx In w
                     fx.Close()
                 Next
-                ' The saved view comes back in the next window.
+                ' The saved view comes back in the next window, also a saved "fail runs only" (-1).
+                WriteStringIni("franzeige", "gutschlecht", "-1", Ordner & "trafotester.ini")
                 f.TSBAnalyse.PerformClick()
                 w = Application.OpenForms.OfType(Of FRAnalyse).ToArray
-                Assert.Equal("10,00 3 0", w(0).TBTol1.Text & " " & w(0).Misoll1.SelectedIndex & " " & w(0).KAchse1.SelectedIndex)
+                Assert.Equal("10,00 3 0 2", w(0).TBTol1.Text & " " & w(0).Misoll1.SelectedIndex & " " & w(0).KAchse1.SelectedIndex & " " & w(0).TSCgutschlecht.SelectedIndex)
             Finally
                 t.Stop()
                 For Each fx In Application.OpenForms.OfType(Of FRAnalyse).ToList
@@ -137,6 +142,71 @@ Namespace ReportTests
         Function Zahlen(w As FRAnalyse) As String
             Return String.Join(" ", {w.TB1Mitt, w.TB1Var, w.TB1Std, w.TB1stdEh, w.TB1min, w.TB1max, w.TB1Cp, w.TB1Cpk, w.TB1Cpo, w.TB1Cpu, w.TB1Cpm}.Select(Function(b) b.Text.Trim))
         End Function
+
+        ''' <summary>The number of results the histogram (series 0 of the chart) counts.</summary>
+        Function Balken(c As AxTeeChart.AxTChart) As Double
+            Return CType(GetType(AxTeeChart.Series).GetField("Y", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c.Series(0)), List(Of Double)).Sum
+        End Function
+
+        ''' <summary>Adds rows to the database (after Oeffnen, whose next call clears all RPT-... rows).</summary>
+        Sub Daten(sql As String)
+            Using c As New MySqlConnection(GetStringIni("allg", "constr1", "", 300, Ordner & "trafotester.ini"))
+                c.Open()
+                Call New MySqlCommand(sql, c).ExecuteNonQuery()
+            End Using
+        End Sub
+
+        ''' <summary>Assigns part teil (added by Daten) and opens the analysis of its first test.</summary>
+        Function Analyse(f As Form1, teil As String) As FRAnalyse
+            f.Btteil.PerformClick()
+            Waehle(f.CBTeil, teil)
+            f.BTZuweis.PerformClick()
+            Klick(f.DGTest, 0)
+            f.TSBAnalyse.PerformClick()
+            Return Application.OpenForms.OfType(Of FRAnalyse).Single
+        End Function
+
+        <Fact> Public Sub AnalyseEinesTestsMitSollwertNull()
+            Dim ini = File.ReadAllText(Ordner & "trafotester.ini")
+            WriteStringIni("franzeige", "toleranz1", "7", Ordner & "trafotester.ini")
+            Dim f = Oeffnen(), t = Melder()
+            Try
+                ' Limits -0,5..0,5 (nominal 0), readings -0,1 and 0,1 (mean 0).
+                Daten("INSERT INTO tblVoltechTestID VALUES ('RPT-T4','R','Ohm','R',-0.5,0.5);" &
+                      "INSERT INTO tblVoltechRunID VALUES ('RPT-N1','2024-05-12 08:00:00','2024-05-12 08:00:00','RPT-AT','RPT-N','RPT-F','RPT-Olga','N8','RPT-B','PASS',0)," &
+                      "('RPT-N2','2024-05-12 09:00:00','2024-05-12 09:00:00','RPT-AT','RPT-N','RPT-F','RPT-Olga','N9','RPT-B','PASS',0);" &
+                      "INSERT INTO tblVoltechResults VALUES ('RPT-N1-1','RPT-N1','RPT-T4',1,'','','',-0.1,'0','PASS'),('RPT-N2-1','RPT-N2','RPT-T4',1,'','','',0.1,'0','PASS')")
+                Dim w = Analyse(f, "RPT-N")
+                ' The user's tolerance stays.
+                Assert.Equal("7", w.TBTol1.Text)
+                ' Measured values around the mean 0, then around the nominal 0: the window answers.
+                w.KAchse1.SelectedIndex = 1
+                w.Misoll1.SelectedIndex = 2
+                Assert.Equal("Anzahl: 2 7", w.TSsl1.Text & " " & w.TBTol1.Text)
+                w.TSMToleranz.PerformClick()
+                Assert.Equal("7", w.TBTol1.Text)
+                w.Close()
+            Finally
+                t.Stop()
+                f.Close()
+                File.WriteAllText(Ordner & "trafotester.ini", ini)
+            End Try
+        End Sub
+
+        <Fact> Public Sub AnalyseVonMehrAls64000Ergebnissen()
+            Dim f = Oeffnen(), t = Melder()
+            Try
+                Daten("INSERT INTO tblVoltechRunID VALUES ('RPT-G1','2024-05-13 08:00:00','2024-05-13 08:00:00','RPT-AT','RPT-G','RPT-F','RPT-Olga','N10','RPT-B','PASS',0);" &
+                      "INSERT INTO tblVoltechResults SELECT CONCAT('RPT-G-',seq),'RPT-G1','RPT-T1',1,'','','',4.8+(seq MOD 5)/10,'0','PASS' FROM seq_1_to_64001")
+                Dim w = Analyse(f, "RPT-G")
+                Assert.Equal("Anzahl: 64001 64001", w.TSsl1.Text & " " & Balken(w.TCH11))
+                w.Close()
+            Finally
+                t.Stop()
+                f.Close()
+                Daten("DELETE FROM tblVoltechResults WHERE RunID = 'RPT-G1'")
+            End Try
+        End Sub
 
         <Fact> Public Sub AnalyseEinesTestsOhneErgebnisseMeldetEs()
             Dim f = Oeffnen(), t = Melder()
