@@ -87,7 +87,7 @@ Public Class FRAnalyse
         TSsl1.Text = MSprache.GetLingu("anzahl") & ":" & Format(g.Anzahl, "")
         TSTB1.Text = "Auswertung " & "DIA 1"
         ' zeig_m_dia must run before zeigdia: it fills Grw(nr).Stdabw and Grw(nr).Mittw, which
-        ' zeigdia uses for the histogram centre and the bell curve.
+        ' zeigdia uses for the histogram centre and the bell curve, and Mf, which it counts.
         zeig_m_dia(testnr, TCH12)
         Call zeigdia(testnr, TCH11)
         If Not i Then
@@ -813,8 +813,8 @@ Public Class FRAnalyse
     End Sub
 
     ''' <summary>
-    ''' Index 0 keeps all rows, 1 drops FAIL rows and 2 drops PASS rows in zeig_m_dia. zeigdia drops
-    ''' FAIL rows for any nonzero value. This handler redraws even before Gestartet is set.
+    ''' Index 0 keeps all rows, 1 drops FAIL rows and 2 drops PASS rows in zeig_m_dia and zeigdia.
+    ''' This handler redraws even before Gestartet is set.
     ''' </summary>
     Private Sub TSCgutschlecht_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSCgutschlecht.SelectedIndexChanged
         Select Case sender.selectedindex

@@ -148,7 +148,7 @@ Namespace ReportTests
             Return CType(GetType(AxTeeChart.Series).GetField("Y", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c.Series(0)), List(Of Double)).Sum
         End Function
 
-        ''' <summary>Adds rows to the database (after Oeffnen, whose next call clears all RPT-... rows).</summary>
+        ''' <summary>Adds rows to the database (after Oeffnen, which clears all RPT-... rows).</summary>
         Sub Daten(sql As String)
             Using c As New MySqlConnection(GetStringIni("allg", "constr1", "", 300, Ordner & "trafotester.ini"))
                 c.Open()
@@ -190,6 +190,7 @@ Namespace ReportTests
                 t.Stop()
                 f.Close()
                 File.WriteAllText(Ordner & "trafotester.ini", ini)
+                Daten("DELETE FROM tblVoltechResults WHERE RunID LIKE 'RPT-N%'; DELETE FROM tblVoltechRunID WHERE RunID LIKE 'RPT-N%'; DELETE FROM tblVoltechTestID WHERE TestID = 'RPT-T4'")
             End Try
         End Sub
 
@@ -204,7 +205,7 @@ Namespace ReportTests
             Finally
                 t.Stop()
                 f.Close()
-                Daten("DELETE FROM tblVoltechResults WHERE RunID = 'RPT-G1'")
+                Daten("DELETE FROM tblVoltechResults WHERE RunID = 'RPT-G1'; DELETE FROM tblVoltechRunID WHERE RunID = 'RPT-G1'")
             End Try
         End Sub
 
