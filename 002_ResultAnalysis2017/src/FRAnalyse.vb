@@ -134,6 +134,8 @@ Public Class FRAnalyse
         Dim i As Single
 
         If laenge <= 1 Then
+            ' A single value is its own mean.
+            If laenge = 1 Then mw = feld(0)
             varianz = 0
             sigma = 0
             Exit Sub

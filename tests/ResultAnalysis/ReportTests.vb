@@ -268,7 +268,7 @@ Namespace ReportTests
             Assert.Equal("2 4 4", String.Join(" ", a(2), a(3), a(4)))
             a = {New Single() {7}, 1.0F, 5.0F, 5.0F, 9.0}
             m.Invoke(w, a)
-            Assert.Equal("0 0 9", String.Join(" ", a(2), a(3), a(4)))
+            Assert.Equal("0 0 7", String.Join(" ", a(2), a(3), a(4)))
             w.Dispose()
         End Sub
 
