@@ -223,8 +223,8 @@ Public Class FrBrimenix
      End Sub
 
     Private Sub Gitter3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Gitter3.CellClick
-        ' Brimenix is 1-based, grid rows are 0-based.
-        BlockLesen(e.RowIndex + 1)
+        ' Brimenix is 1-based, grid rows are 0-based. Column headers and spare rows hold no block.
+        If e.RowIndex >= 0 AndAlso Gitter3.Item(1, e.RowIndex).Value IsNot Nothing Then BlockLesen(e.RowIndex + 1)
     End Sub
     Private Sub BlockLesen(ByVal zeile As Integer)
         Dim kopfdef As String
@@ -246,6 +246,7 @@ Public Class FrBrimenix
         Gitter1.Item(1, 9).Value = Brimenix(zeile).Benutzer
 
         Gitter2.RowCount = 1
+        DGTest.Rows.Clear()
 
         kopfdef = arrText.Item(Brimenix(zeile).StartKopf)
         kopfdef = kopfdef.Replace("""", "")
@@ -261,9 +262,13 @@ Public Class FrBrimenix
         ' limits, so no tests are listed.
         If kopfres = "VOLTECH AT3600 RESULTS FILE" Then
             DGTest.Rows.Clear()
+            Gitter3.Enabled = True
+            Me.Cursor = Cursors.Default
             Exit Sub
         ElseIf kopfres = "" Then
             DGTest.Rows.Clear()
+            Gitter3.Enabled = True
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
         arrtest = kopfdef.Split(",")
@@ -280,6 +285,8 @@ Public Class FrBrimenix
         Gitter2.RowCount = 3
         For akt = 0 To arrtest.Length - 1
             If g.abbruch = True Then
+                Gitter3.Enabled = True
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
             If arrtest(akt) > "" Then
@@ -293,6 +300,7 @@ Public Class FrBrimenix
                     Takt(testNr).SC_Comp = ""
                     Takt(testNr).Load_Comp = ""
                     Takt(testNr).Nummer = testNr
+                    Takt(testNr).TestID = Nothing
                     Takt(testNr).MaxLimit = 0
                     Takt(testNr).MinLimit = 0
                     Takt(testNr).Mnemonic = arrtest(akt).Substring(4, arrtest(akt).Length - 4).Trim
@@ -456,7 +464,8 @@ Public Class FrBrimenix
                     End If
                 End If
 
-                If Gitter3.Item(0, step0).Value = True Then
+                ' A block without result rows has no time in column 6 and nothing to write.
+                If Gitter3.Item(0, step0).Value = True AndAlso Gitter3.Item(6, step0).Value IsNot Nothing Then
                     Gitter3.Rows(step0).DefaultCellStyle.BackColor = Color.LightBlue
                     BlockLesen(step0 + 1)
                     DGTest.Refresh()
@@ -828,21 +837,23 @@ Public Class FrBrimenix
                 If DatenBank.BStest.Count > 0 Then
                     For t2 As Integer = 0 To DatenBank.BStest.Count - 1
                         If DatenBank.BStest(t2)("MinLimit") = Takt(i).MinLimit Then
-                            If DatenBank.BStest.Current("Maxlimit") = Takt(i).MaxLimit Then
+                            If DatenBank.BStest(t2)("Maxlimit") = Takt(i).MaxLimit Then
                                 testok = True
 
-                                Takt(i).TestID = DatenBank.BStest.Current("TestID")
+                                Takt(i).TestID = DatenBank.BStest(t2)("TestID")
                             End If
                         End If
 
                     Next
 
                 End If
-                ' Any stored CTY definition counts as a match. This branch does not set TestID.
+                ' Any stored CTY definition counts as a match. Without a match on the limits, the first one
+                ' gives the TestID.
                 If Takt(i).Mnemonic = "CTY" Then
                     DatenBank.BStest.Filter = "TestMnemonic = 'CTY'"
 
                     If DatenBank.BStest.Count > 0 Then
+                        If testok = False Then Takt(i).TestID = DatenBank.BStest(0)("TestID")
                         testok = True
                     End If
                 End If
@@ -908,8 +919,8 @@ Public Class FrBrimenix
     End Sub
 
     Private Sub Gitter3_MouseClick(sender As Object, e As MouseEventArgs) Handles Gitter3.MouseClick
-        If e.Button = MouseButtons.Right Then
-            ' A right click writes only the block of the current row.
+        If e.Button = MouseButtons.Right AndAlso Gitter3.Item(6, Gitter3.CurrentRow.Index).Value IsNot Nothing Then
+            ' A right click writes only the block of the current row, if it has result rows.
             LesenSchreiben(True)
         End If
     End Sub

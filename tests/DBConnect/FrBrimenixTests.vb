@@ -27,6 +27,45 @@ Namespace DBConnectTests
         End Sub
 
         <Fact>
+        Public Sub Klick_auf_Spaltenkopf_oder_leere_Zeile_liest_keinen_Block()
+            Dim b = Oeffnen()
+            Rufe(b, "Lesen", Beispiel)
+            Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, 1))
+            Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, -1))
+            Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, 2))
+            b.Gitter3.CurrentCell = b.Gitter3.Item(1, 2)
+            Rufe(b, "Gitter3_MouseClick", b.Gitter3, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+            ' weiter gezeigt: der zuletzt angeklickte Block 2
+            Assert.Equal("DBCFX2", b.Gitter1.Item(1, 7).Value)
+            Assert.Equal({"R", "LS", "CTY", "ILK", "PHAS"}, Enumerable.Range(0, 5).Select(Function(r) CStr(b.DGTest.Item(1, r).Value)).ToArray)
+            Assert.True(b.Gitter3.Enabled)
+            b.ToolStripButton1.PerformClick()
+        End Sub
+
+        <Fact>
+        Public Sub Bloecke_ohne_Grenzwertzeile_und_mit_gleichen_Tests_schreiben_je_Block_die_eigene_TestID()
+            Dim b = Oeffnen()
+            Sql("DELETE FROM tblVoltechResults WHERE RunID LIKE 'DBC0002%'")
+            Sql("DELETE FROM tblVoltechRunID WHERE RunID LIKE 'DBC0002%'")
+            ' zuerst eine Datei mit mehr Zeilen in Block 2, dann eine, deren Block 2 keine Grenzwertzeile und keine Zeilen hat
+            Rufe(b, "Lesen", Beispiel)
+            Rufe(b, "Lesen", Path.Combine(Path.GetDirectoryName(Beispiel), "bloecke.brimenix"))
+            Rufe(b, "Gitter3_CellClick", b.Gitter3, New DataGridViewCellEventArgs(1, 1))
+            Assert.True(b.Gitter3.Enabled)
+            Assert.Equal(Cursors.Default, b.Cursor)
+            Dim t = Bediene(b)
+            b.TSLesenschreiben.PerformClick()
+            t.Stop()
+            Assert.Equal(4, Anzahl("tblVoltechRunID", "DBC0002"))
+            Dim je = Function(bed As String) Sql("SELECT COUNT(*) FROM tblVoltechResults r JOIN tblVoltechTestID d ON d.TestID = r.TestID WHERE r.RunID LIKE 'DBC0002%' AND " & bed)
+            ' RLS mit Minimum 91.5 in Block 1, mit 81.5 in Block 3 und 4 (zwei Definitionen mit gleichem Maximum)
+            Assert.Equal({1L, 3L}, {je("d.MinLimit = 91.5"), je("d.MinLimit = 81.5")})
+            ' RLP hat nur in Block 1 Grenzen, in Block 3 und 4 die Prüfart "-"; CTY in jedem Lauf, in Block 4 als Test 2
+            Assert.Equal({1L, 4L}, {je("d.TestMnemonic = 'RLP'"), je("d.TestMnemonic = 'CTY'")})
+            b.ToolStripButton1.PerformClick()
+        End Sub
+
+        <Fact>
         Public Sub Schreiben_legt_Geraet_Tests_Laeufe_Ergebnisse_an_und_doppelt_nichts()
             Dim b = Oeffnen()
             Rufe(b, "Lesen", Datei("DBT0003"))
