@@ -16,7 +16,7 @@ Module adodb1
         Dim SQL As String = "Unitid = '" & UnitID.Trim & "'"
         ' ADO cursor type 3 is static and lock type 3 is optimistic, so AddNew and Update work on
         ' the recordset.
-        TB.Open("tblvolunitId", Db, 3, 3)
+        TB.Open("tblVoltechATUnitID", Db, 3, 3)
         TB.Find(SQL)
         If TB.EOF Then
             TB.AddNew()
@@ -32,6 +32,7 @@ Module adodb1
             g.AtUnitID = TB.Fields("AtUnitID").Value
             g.UnitID = UnitID
         End If
+        TB.Close()
 
     End Sub
 
@@ -66,6 +67,7 @@ Module adodb1
         Else
             RunID = TB.Fields("RunID").Value
         End If
+        TB.Close()
         TB = Nothing
     End Sub
 
@@ -89,6 +91,7 @@ Module adodb1
         TB.Fields("SC_Comp").Value = "N/A"
         TB.Fields("Load_Comp").Value = "N/A"
         TB.Update()
+        TB.Close()
     End Sub
 
 
@@ -100,7 +103,7 @@ Module adodb1
         If TB.EOF Then
             TB.AddNew()
             TB.Fields("RunID").Value = RunID
-            TB.Fields("Date").Value = g.Datum & " " & R.Time.ToString("hh:mm:ss")
+            TB.Fields("Date").Value = g.Datum & " " & R.Time.ToString("HH:mm:ss")
             TB.Fields("TIME").Value = TB.Fields("Date")
             TB.Fields("ATUnitID").Value = g.AtUnitID
             TB.Fields("PartID").Value = R.Part
@@ -112,12 +115,13 @@ Module adodb1
             TB.Fields("Progid").Value = 0
             TB.Update()
         End If
+        TB.Close()
     End Sub
 
 
     Public Sub SResult(ResultID As String, NR As Integer)
         Dim TB As New ADODB.Recordset
-        TB.Filter = "ResultID = " & ResultID
+        TB.Filter = "ResultID = '" & Replace(ResultID, "'", "''") & "'"
         ' Single quotes are doubled so the ID stays inside the SQL string literal.
         Dim SQL As String = "select * from tblvoltechresults Where ResultID = '" & Replace(ResultID, "'", "''") & "'"
         TB.Open(SQL, db, 3, 3)
