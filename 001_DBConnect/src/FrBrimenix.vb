@@ -301,6 +301,8 @@ Public Class FrBrimenix
                     Takt(testNr).Load_Comp = ""
                     Takt(testNr).Nummer = testNr
                     Takt(testNr).TestID = Nothing
+                    ' A test without limit columns (CTY) keeps an empty check type, not the last block's.
+                    Takt(testNr).Checktyp = ""
                     Takt(testNr).MaxLimit = 0
                     Takt(testNr).MinLimit = 0
                     Takt(testNr).Mnemonic = arrtest(akt).Substring(4, arrtest(akt).Length - 4).Trim

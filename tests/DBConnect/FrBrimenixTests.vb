@@ -62,6 +62,8 @@ Namespace DBConnectTests
             Assert.Equal({1L, 3L}, {je("d.MinLimit = 91.5"), je("d.MinLimit = 81.5")})
             ' RLP hat nur in Block 1 Grenzen, in Block 3 und 4 die Prüfart "-"; CTY in jedem Lauf, in Block 4 als Test 2
             Assert.Equal({1L, 4L}, {je("d.TestMnemonic = 'RLP'"), je("d.TestMnemonic = 'CTY'")})
+            ' CTY ohne Grenzwertspalten hat eine leere Prüfart, kein NULL, das die Analyse nicht lesen kann
+            Assert.Equal(0L, Sql("SELECT COUNT(*) FROM tblVoltechTestID WHERE TestMnemonic = 'CTY' AND CheckType IS NULL"))
             b.ToolStripButton1.PerformClick()
         End Sub
 
