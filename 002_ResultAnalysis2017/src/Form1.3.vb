@@ -107,30 +107,31 @@ Partial Public Class Form1
         ' Only this branch assigns FString instead of appending, so it must come first to start a
         ' new expression.
         If Not IsNothing(Mtrafo.R.F.Unit) Then
+            FWerte.Clear()
             If Mtrafo.R.F.Unit <> "" Then
-                FString = "ATUnitID = " & If(DatenBank.Mys, "@Unit", "?") & " and"
+                FString = "ATUnitID = " & SqlParam(FWerte, Mtrafo.R.F.Unit) & " and"
             Else
                 FString = ""
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Part) Then
             If Mtrafo.R.F.Part <> "" Then
-                FString = FString & " PartID = " & If(DatenBank.Mys, "@Part", "?") & " and"
+                FString = FString & " PartID = " & SqlParam(FWerte, Mtrafo.R.F.Part.Trim) & " and"
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Batch) Then
             If Mtrafo.R.F.Batch <> "" Then
-                FString = FString & " BatchID = " & If(DatenBank.Mys, "@Batch", "?") & " and"
+                FString = FString & " BatchID = " & SqlParam(FWerte, Mtrafo.R.F.Batch) & " and"
             End If
         End If
         If Not IsNothing(Mtrafo.R.F.Oper) Then
             If Mtrafo.R.F.Oper <> "" Then
-                FString = FString & " OperatorID = " & If(DatenBank.Mys, "@Oper", "?") & " and"
+                FString = FString & " OperatorID = " & SqlParam(FWerte, Mtrafo.R.F.Oper) & " and"
             End If
         End If
         ' This strips the trailing "and". For example, Unit and Part on MySQL give "ATUnitID =
-        ' @Unit and PartID = @Part and", which becomes "ATUnitID = @Unit and PartID = @Part ".
-        ' BTZuweis_Click binds the values in this order.
+        ' @p1 and PartID = @p2 and", which becomes "ATUnitID = @p1 and PartID = @p2 ". FWerte
+        ' holds their values for BTZuweis_Click.
         If Microsoft.VisualBasic.Right(FString, 3) = "and" Then FString = FString.Substring(0, FString.Length - 3)
 
     End Sub

@@ -51,10 +51,7 @@ Partial Public Class Form1
             DaRun = New OleDb.OleDbDataAdapter(Auswahl, CONNSTRING)
             CBRun = New OleDb.OleDbCommandBuilder(DaRun)
         End If
-        If R.F.Unit > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Unit", R.F.Unit)
-        If R.F.Part > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Part", R.F.Part.Trim)
-        If R.F.Batch > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Batch", R.F.Batch)
-        If R.F.Oper > "" Then DaRun.SelectCommand.Parameters.AddWithValue("@Oper", R.F.Oper)
+        ParameterSetzen(DaRun, FWerte)
         DaRun.Fill(DS, "DT_tblvoltechrunid")
         DTRun = DS.Tables("DT_tblvoltechrunid")
         BSRun2 = New BindingSource

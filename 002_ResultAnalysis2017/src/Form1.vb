@@ -23,6 +23,8 @@ Partial Public Class Form1
     ''' string, and concatenation with &amp; treats it as no text.
     ''' </summary>
     Dim FString As String
+    ''' <summary>The values of FString's placeholders, in their order (SqlParam).</summary>
+    Dim FWerte As New List(Of Object)
     Dim FPass As String
 
     ''' <summary>

@@ -24,9 +24,10 @@ Namespace ResultAnalysisTests
             Dim f = Oeffnen()
             Waehle(f.CBGerät, "AT3600-RA01")
             Waehle(f.CBTeil, "RA-P1")
-            Assert.Equal("ATUnitID = @Unit and PartID = @Part ", FString(f))
+            Assert.Equal("ATUnitID = @p1 and PartID = @p2 ", FString(f))
+            Assert.Equal({"RA-AT1", "RA-P1"}, GetType(Form1).GetField("FWerte", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
             f.BTgerät.PerformClick()
-            Assert.Equal(" PartID = @Part ", FString(f))
+            Assert.Equal(" PartID = @p1 ", FString(f))
             f.Close()
         End Sub
 
