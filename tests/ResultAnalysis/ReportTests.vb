@@ -9,12 +9,17 @@ Namespace ReportTests
     Friend Module Rpt
         Public Const Ordner = "/usr/share/TALSAVEX/"
 
-        ''' <summary>Opens the program's main window (the default instance, which FRAnalyse reads) and assigns part teil.</summary>
-        Function Oeffnen(Optional teil As String = "RPT-P") As Form1
+        ''' <summary>Adds rows to the database (Oeffnen first clears all RPT-... rows with rpt_data.sql).</summary>
+        Sub Daten(sql As String)
             Using c As New MySqlConnection(GetStringIni("allg", "constr1", "", 300, Ordner & "trafotester.ini"))
                 c.Open()
-                Call New MySqlCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ResultAnalysis", "rpt_data.sql")), c).ExecuteNonQuery()
+                Call New MySqlCommand(sql, c).ExecuteNonQuery()
             End Using
+        End Sub
+
+        ''' <summary>Opens the program's main window (the default instance, which FRAnalyse reads) and assigns part teil.</summary>
+        Function Oeffnen(Optional teil As String = "RPT-P") As Form1
+            Daten(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ResultAnalysis", "rpt_data.sql")))
             Dim f = ResultAnalysis2017.My.MyProject.Forms.Form1
             f.Show()
             Waehle(f.CBTeil, teil)
@@ -59,19 +64,14 @@ Namespace ReportTests
             f.TSBPdfquer.PerformClick()
             Assert.Contains("842 x 595", Pdf(ziel, "pdfinfo"))
             ' 18 tests and 75 runs in portrait: three blocks of up to 8 tests, each on two pages (70 runs fit on one).
-            Using c As New MySqlConnection(ConStr(1))
-                c.Open()
-                Dim k As New MySqlCommand("INSERT INTO tblVoltechTestID VALUES " & String.Join(",", Enumerable.Range(1, 18).Select(Function(j) $"('RPT-V{j}','R','Ohm','R',4.5,5.5)")) &
+            Daten("INSERT INTO tblVoltechTestID VALUES " & String.Join(",", Enumerable.Range(1, 18).Select(Function(j) $"('RPT-V{j}','R','Ohm','R',4.5,5.5)")) &
                     "; INSERT INTO tblVoltechRunID VALUES " & String.Join(",", Enumerable.Range(1, 75).Select(Function(r) $"('RPT-V{r}','2024-06-01 08:00:00','2024-06-01 08:00:00','RPT-AT','RPT-V','RPT-F','RPT-Olga','N','RPT-B','PASS',0)")) &
-                    "; INSERT INTO tblVoltechResults VALUES " & String.Join(",", From r In Enumerable.Range(1, 75), j In Enumerable.Range(1, 18) Select $"('RPT-V{r}-{j}','RPT-V{r}','RPT-V{j}',{j},'','','',5,'0','PASS')"), c)
-                k.ExecuteNonQuery()
-                f.Btteil.PerformClick()
-                Waehle(f.CBTeil, "RPT-V")
-                f.BTZuweis.PerformClick()
-                f.TSBPdf.PerformClick()
-                k.CommandText = "DELETE FROM tblVoltechResults WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechRunID WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechTestID WHERE TestID LIKE 'RPT-V%'"
-                k.ExecuteNonQuery()
-            End Using
+                    "; INSERT INTO tblVoltechResults VALUES " & String.Join(",", From r In Enumerable.Range(1, 75), j In Enumerable.Range(1, 18) Select $"('RPT-V{r}-{j}','RPT-V{r}','RPT-V{j}',{j},'','','',5,'0','PASS')"))
+            f.Btteil.PerformClick()
+            Waehle(f.CBTeil, "RPT-V")
+            f.BTZuweis.PerformClick()
+            f.TSBPdf.PerformClick()
+            Daten("DELETE FROM tblVoltechResults WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechRunID WHERE RunID LIKE 'RPT-V%'; DELETE FROM tblVoltechTestID WHERE TestID LIKE 'RPT-V%'")
             text = Pdf(ziel)
             Assert.Matches("Pages: +6\n", Pdf(ziel, "pdfinfo"))
             Assert.Equal("3 3 2", System.Text.RegularExpressions.Regex.Matches(text, "(?m)^ *1 +PASS +5,0000").Count & " " & System.Text.RegularExpressions.Regex.Matches(text, "(?m)^ *71 +PASS +5,0000").Count & " " & System.Text.RegularExpressions.Regex.Matches(text, "018 R").Count)
@@ -164,14 +164,6 @@ Namespace ReportTests
         Function Balken(c As AxTeeChart.AxTChart) As Double
             Return CType(GetType(AxTeeChart.Series).GetField("Y", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c.Series(0)), List(Of Double)).Sum
         End Function
-
-        ''' <summary>Adds rows to the database (after Oeffnen, which clears all RPT-... rows).</summary>
-        Sub Daten(sql As String)
-            Using c As New MySqlConnection(GetStringIni("allg", "constr1", "", 300, Ordner & "trafotester.ini"))
-                c.Open()
-                Call New MySqlCommand(sql, c).ExecuteNonQuery()
-            End Using
-        End Sub
 
         ''' <summary>Assigns part teil (added by Daten) and opens the analysis of its first test.</summary>
         Function Analyse(f As Form1, teil As String) As FRAnalyse
