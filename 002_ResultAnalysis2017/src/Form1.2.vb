@@ -4,7 +4,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ' Fenstervariable
-    Dim UnitT1(200) ,UnitT2(200),UnitT3(200) As String
+    Dim UnitATID(200) ,UnitAnzeige(200),UnitTypID(200) As String
 
     Public Sub New()
         InitializeComponent()
@@ -16,7 +16,6 @@ Partial Public Class Form1
     ''' <remarks></remarks>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Applpath As String
-        Applpath = Environ$("APPDATA")
         If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New WindowsFontResolver
 
         ' Indexes 1 to 3 hold the three configurations, and index 0 is not used.
@@ -29,14 +28,8 @@ Partial Public Class Form1
         ' Both template files are written only when Vorlage1.mk3 is missing. An existing Kopf.mk3
         ' is then overwritten as well.
         If My.Computer.FileSystem.FileExists(Applpath & "\Vorlage1.mk3") = False Then
-            Dim Inhalt As String
-
-            Inhalt = ""
-            Inhalt = My.Resources.Vorlage1
-            My.Computer.FileSystem.WriteAllText(Applpath & "\Vorlage1.mk3", Inhalt, False)
-
-            Inhalt = My.Resources.Kopf
-            My.Computer.FileSystem.WriteAllText(Applpath & "\Kopf.mk3", My.Resources.Kopf.ToString(), False)
+            My.Computer.FileSystem.WriteAllText(Applpath & "\Vorlage1.mk3", My.Resources.Vorlage1, False)
+            My.Computer.FileSystem.WriteAllText(Applpath & "\Kopf.mk3", My.Resources.Kopf, False)
 
         End If
 
@@ -273,7 +266,7 @@ Partial Public Class Form1
         BSUnit.DataSource = DTUnit
 
         CBGerät.Items.Clear()
-        ReDim UnitT1(BSUnit.Count), UnitT2(BSUnit.Count), UnitT3(BSUnit.Count)
+        ReDim UnitATID(BSUnit.Count), UnitAnzeige(BSUnit.Count), UnitTypID(BSUnit.Count)
 
         For i = 0 To BSUnit.Count - 1
             If IsDBNull(BSUnit(i)("UNITID")) Then
@@ -281,12 +274,12 @@ Partial Public Class Form1
                 If BSUnit(i)("UNITID") > "" Then
                     ' The arrays are indexed by binding row, so rows with an empty UnitID leave
                     ' gaps. They are sized to the rows above.
-                    UnitT1(i) = BSUnit(i)("ATUnitID")
+                    UnitATID(i) = BSUnit(i)("ATUnitID")
                     ' Trimmed type and id are joined for display, so "X1 " and "042" give
-                    ' "X1-042". UnitT3 keeps the same pair separated by ";".
-                    UnitT2(i) = BSUnit(i)("UnitType").trim & "-" & BSUnit(i)("UnitID").trim
-                    UnitT3(i) = BSUnit(i)("UnitType").trim & ";" & BSUnit(i)("UnitID").trim
-                        CBGerät.Items.Add(UnitT2(i))
+                    ' "X1-042". UnitTypID keeps the same pair separated by ";".
+                    UnitAnzeige(i) = BSUnit(i)("UnitType").trim & "-" & BSUnit(i)("UnitID").trim
+                    UnitTypID(i) = BSUnit(i)("UnitType").trim & ";" & BSUnit(i)("UnitID").trim
+                        CBGerät.Items.Add(UnitAnzeige(i))
 
                 End If
             End If

@@ -18,7 +18,7 @@ Partial Class Form1
     Friend WithEvents SResRes As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SResMin As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SResMax As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents BeebdenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BeendenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CreatePdfToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AnalyseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BrimenixDateiLesenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

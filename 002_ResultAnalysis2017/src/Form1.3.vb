@@ -156,7 +156,6 @@ Partial Public Class Form1
         Mtrafo.R.F.Part = ""
         Mtrafo.g.Benutzer = ""
         cbFüllen(sender)
-        Exit Sub
 
     End Sub
     Private Sub CBGerät_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBGerät.SelectedIndexChanged
@@ -165,22 +164,22 @@ Partial Public Class Form1
         Dim ZR() As String
 
         Unit = sender.text.trim
-        Fun = Array.IndexOf(UnitT2, Unit, 0)
+        Fun = Array.IndexOf(UnitAnzeige, Unit, 0)
         If Fun >= 0 Then
-            Mtrafo.R.F.Unit = UnitT1(Fun)
+            Mtrafo.R.F.Unit = UnitATID(Fun)
             Mtrafo.g.AtUnitID = Mtrafo.R.F.Unit
-            ' UnitT3 entries must have at least two ";" parts, for example "T;5" gives UnitTyp "T"
+            ' UnitTypID entries must have at least two ";" parts, for example "T;5" gives UnitTyp "T"
             ' and UnitID "5".
-            ZR = UnitT3(Fun).Split(";")
+            ZR = UnitTypID(Fun).Split(";")
             Mtrafo.g.UnitID = ZR(1)
             Mtrafo.g.UnitTyp = ZR(0)
-            LBUnit.Text = "Unit=" + UnitT2(Fun)
+            LBUnit.Text = "Unit=" + UnitAnzeige(Fun)
             LBUnit.BackColor = System.Drawing.Color.LightGreen
         Else
-            ' A name not found in UnitT2 clears the unit filter.
+            ' A name not found in UnitAnzeige clears the unit filter.
             Mtrafo.R.F.Unit = ""
             Mtrafo.g.AtUnitID = Mtrafo.R.F.Unit
-            Mtrafo.g.UnitName = UnitT3(0)
+            Mtrafo.g.UnitName = UnitTypID(0)
         End If
 
         cbFüllen(sender)

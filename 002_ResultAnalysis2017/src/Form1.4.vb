@@ -125,10 +125,8 @@ Partial Public Class Form1
                 Filtered = True
             End If
         End If
-        Dim STarray As String
         If CBStart.Checked Then
-            STarray = SqlParam(TestWerte, DTPStart.Value)
-            vSQLtest = vSQLtest & " AND tblVoltechrunid.time >= " & STarray
+            vSQLtest = vSQLtest & " AND tblVoltechrunid.time >= " & SqlParam(TestWerte, DTPStart.Value)
         End If
         If CBEnde.Checked Then
             vSQLtest = vSQLtest & " AND tblVoltechrunid.time <= " & SqlParam(TestWerte, DTPEnd.Value)
@@ -207,10 +205,8 @@ Partial Public Class Form1
         End If
 
         'Starttime
-        Dim TimeString6 As String
         If CBStart.Checked Then
-            TimeString6 = SqlParam(ResultWerte, DTPStart.Value)
-            vSqlResult = vSqlResult & " AND tblVoltechrunid.time >= " & TimeString6
+            vSqlResult = vSqlResult & " AND tblVoltechrunid.time >= " & SqlParam(ResultWerte, DTPStart.Value)
         End If
         'Endtime
         If CBEnde.Checked Then
@@ -238,8 +234,6 @@ Partial Public Class Form1
         DTResult = DS.Tables("DT_tblVoltechResults")
         TSLresults.Text = DTResult.Rows.Count
         BSResult.DataSource = DTResult
-        i = BSResult.Count
-        Dim wSer As String = ""
         TBPart.Text = R.F.Part
         TBUnit.Text = R.F.Unit
         TBOper.Text = R.F.Oper
@@ -298,7 +292,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RBPF.CheckedChanged, RBPass.CheckedChanged, RBFail.CheckedChanged
+    Private Sub RBPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RBPF.CheckedChanged, RBPass.CheckedChanged, RBFail.CheckedChanged
         If sender.checked = True Then
             Select Case sender.name
                 Case "RBPF"
@@ -336,8 +330,8 @@ Partial Public Class Form1
         ' Document is recreated here, so only the pages added inside the loop end up in the saved
         ' file.
         Document = New PdfDocument
-        Dim wFisrt As Integer
-        Dim Wsec As Integer = 0
+        Dim Weiter As Integer
+        Dim LaufStart As Integer = 0
         Dim Tseite As Integer = 0
         Dim AEnde As Integer = DGTest.RowCount - 1
         Dim AStart As Integer = 0
@@ -359,15 +353,15 @@ Partial Public Class Form1
             Gfx = XGraphics.FromPdfPage(page, XGraphicsUnit.Millimeter)
             PD.Brush = XBrushes.Black
             DatenKopfSchreiben(AStart, AEnd)
-            wFisrt = DatenSchreiben(Wsec, AStart, AEnd)
+            Weiter = DatenSchreiben(LaufStart, AStart, AEnd)
             ' Once all runs of a block are printed, the next block of tests starts again at the
-            ' first run. Setting wFisrt to 1 forces that extra pass. On the last pass, wFisrt comes
+            ' first run. Setting Weiter to 1 forces that extra pass. On the last pass, Weiter comes
             ' from DatenSchreiben.
-            If wFisrt = 0 AndAlso AEnd < AEnde Then
+            If Weiter = 0 AndAlso AEnd < AEnde Then
                 AStart = AEnd + 1
                 AEnd = Math.Min(AEnd + If(Format = 0, 8, 13), AEnde)
-                Wsec = 0
-                wFisrt = 1
+                LaufStart = 0
+                Weiter = 1
             End If
             Dim vlg As String = My.Settings.Vorlage
             ' The template setting is split at backslashes (or slashes). For example, "D:\a\b.pdf" gives
@@ -391,7 +385,7 @@ Partial Public Class Form1
             g.Schlecht = CLng(TBFail.Text)
             g.Datum = DTPStart.Value()
             MPDFprint.PDFLesmaske(Adresse(Adresse.Length - 1))
-        Loop While wFisrt = 1
+        Loop While Weiter = 1
         Dim ff As String = My.Settings.Ziel
 
         Try
@@ -408,15 +402,15 @@ Partial Public Class Form1
     ''' Writes the column headers and the converted limits for the tests TestStart to TestEnde.
     ''' </summary>
     Private Sub DatenKopfSchreiben(ByVal TestStart As Integer, ByVal TestEnde As Integer)
-        Dim Line() As String = {"20", "28", "36", "46", "56", "66", "120", "134", "148", "162", "174"}
+        Dim posx() As String = {"20", "28", "36", "46", "56", "66", "120", "134", "148", "162", "174"}
         Dim wEh As String
         Dim ganz As Integer = -1
         Dim wWert As Single
         MPDFprint.PDFont("ARIAL")
         MPDFprint.PDSize(6)
         MPDFprint.PDBold(0)
-        MPDFprint.Print("Result #", Line(0), 50)
-        MPDFprint.Print("Pass/Fail", Line(1), 50)
+        MPDFprint.Print("Result #", posx(0), 50)
+        MPDFprint.Print("Pass/Fail", posx(1), 50)
         For i As Integer = TestStart To TestEnde
             takt(i).MinLimit = DGTest.Item("Cminlimit", i).Value
             takt(i).MaxLimit = DGTest.Item("CMaxlimit", i).Value

@@ -9,10 +9,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Function DatenSchreiben(ByRef Start As Integer, TestStart As Integer, TestEnde As Integer) As Integer
-        ' posy(0) and posy(1) are the x positions of the run number and the DGRun column 9 value.
-        Dim posy() As String = {"20", "28", "36", "46", "56", "66", "120", "134", "148", "162", "174"}
-
-        Dim posyg() As String = {"25", "33", "39", "49", "59", "69", "123", "137", "151", "165", "177"}
+        ' posx(0) and posx(1) are the x positions of the run number and the DGRun column 9 value.
+        Dim posx() As String = {"20", "28", "36", "46", "56", "66", "120", "134", "148", "162", "174"}
 
         If IsNothing(BSResult) Then Return 0
         BSResult.MoveFirst()
@@ -27,8 +25,8 @@ Partial Public Class Form1
                 Start = i
                 Exit Function
             End If
-            MPDFprint.Print(CStr(i + 1), posy(0), PD.AY)
-            MPDFprint.Print(DGRun.Item(9, i).Value, posy(1), PD.AY)
+            MPDFprint.Print(CStr(i + 1), posx(0), PD.AY)
+            MPDFprint.Print(DGRun.Item(9, i).Value, posx(1), PD.AY)
             ' Each run selects its own results, sorted by TestNo, so TestStart and TestEnde index
             ' positions in that sorted list.
             BSResult.Filter = If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.RunID", "RunID") & " = '" & DGRun("ColRunID", i).Value & "'"
@@ -46,11 +44,9 @@ Partial Public Class Form1
                 BSTest2.Filter = "testID= '" & Werte("TestID") & "'"
 
                 If BSTest2.Current("Checktype") <> "POL" Then
-                    Dim b1 As String           'TblVoltechRunID.runid
                     Dim tsta As Integer
                     Dim bstatus As String
                     Dim val As Double
-                    b1 = Werte(If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.runid", "RunID"))
                     tsta = Werte("TEStNo")
                     bstatus = Werte("PassFail")
                     val = Werte("Result")
@@ -152,7 +148,7 @@ Partial Public Class Form1
             End If
         End If
 
-        anzahl_dia = 0   'neu
+        anzahl_dia = 0
 
         Rsg.TestID = ""
         Rsg.TestID2 = ""
@@ -203,10 +199,9 @@ Partial Public Class Form1
         anzahl_dia = Math.Min(2, Count)
     End Sub
     Private Sub DGRun_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGRun.CellClick
-        Dim Test, Zeile, Zeile2 As Integer
-        Dim result, Status, SWandlung As String
+        Dim Test, Zeile As Integer
+        Dim result, SWandlung As String
         Dim Wert, Res As Single
-        Dim WField As DataRowView
 
 
         PD.AY += 3
@@ -245,7 +240,6 @@ Partial Public Class Form1
                     DGRes.Item(4, Zeile).Value = inidatei.DRound(BSTest2.Current("MinLimit") * Res, 5) ' "0.0000 "
                     DGRes.Item(5, Zeile).Value = inidatei.DRound(BSTest2.Current("MaxLimit") * Res, 5) ' "0.0000 "
                 End If
-                Status = Werte("PassFail")
                 DGRes.Item(2, Zeile).Value = result
                 DGRes.Item(3, Zeile).Value = SWandlung
             End If
@@ -258,7 +252,7 @@ Partial Public Class Form1
     Private Sub CreatePdfToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CreatePdfToolStripMenuItem.Click
 
     End Sub
-    Private Sub BeebdenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BeebdenToolStripMenuItem.Click
+    Private Sub BeendenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BeendenToolStripMenuItem.Click
         ' End terminates the process right after Close, which also ends any open analysis windows.
         Me.Close()
         End
@@ -292,8 +286,7 @@ Partial Public Class Form1
         SaveFileDialog1.Filter = "*.csv|*.csv"
         If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         bericht = SaveFileDialog1.FileName
-        Dim inhalt2, s, pfad As String
-        Dim vorstr() As String
+        Dim inhalt2 As String
         inhalt2 = "VOLTECH AT3600 RESULT FILE;;;"
         inhalt2 = inhalt2 & "AT3600 ID:" & g.UnitID & ";;"
         inhalt2 = inhalt2 & "Part#:" & g.PartID & ";;"
@@ -341,10 +334,6 @@ Partial Public Class Form1
                 Dim Werte As DataRowView
                 Werte = BSResult.Item(j)
                 BSTest2.Filter = "testID= '" & Werte("TestID") & "'"
-
-                Dim b1 As String           'TblVoltechRunID.runid
-
-                b1 = Werte(If(g.SQL(g.AktKonf) = 0, "TblVoltechRunID.runid", "RunID"))
                 tsta = Werte("TEStNo")
                 bstatus = Werte("PassFail")
                 val = Werte("Result")
@@ -358,8 +347,6 @@ Partial Public Class Form1
         Next
 
         My.Computer.FileSystem.WriteAllText(bericht, inhalt2, False)
-        pfad = My.Settings.Vorlage
-        vorstr = pfad.Split("\")
 
         Mtrafo.g.Anzahl = DGRun.RowCount
         ' CLng raises an exception for empty or non-numeric pass and fail text. By that point the
@@ -396,7 +383,7 @@ Partial Public Class Form1
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
 
     End Sub
-    Private Sub DGRun_MouseSoubleClick(sender As Object, e As MouseEventArgs) Handles DGRun.MouseDoubleClick
+    Private Sub DGRun_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles DGRun.MouseDoubleClick
         ' zeitwahl is 1 after clicking LBStart and 2 after clicking LBEnde. Otherwise a double
         ' click changes no date.
         If zeitwahl = 1 Then

@@ -18,7 +18,7 @@ Partial Class Form1
         Me.TSMDelall = New System.Windows.Forms.ToolStripMenuItem()
         Me.TSMDelSel = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.BeebdenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TSBändern = New System.Windows.Forms.ToolStripMenuItem()
         Me.VorlageUndZielÄndernToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -156,7 +156,7 @@ Partial Class Form1
         '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CreatePdfToolStripMenuItem, Me.AnalyseToolStripMenuItem, Me.BrimenixDateiLesenToolStripMenuItem, Me.StartKustServerToolStripMenuItem, Me.MIDeleteData, Me.ExportToolStripMenuItem, Me.BeebdenToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CreatePdfToolStripMenuItem, Me.AnalyseToolStripMenuItem, Me.BrimenixDateiLesenToolStripMenuItem, Me.StartKustServerToolStripMenuItem, Me.MIDeleteData, Me.ExportToolStripMenuItem, Me.BeendenToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         resources.ApplyResources(Me.DateiToolStripMenuItem, "DateiToolStripMenuItem")
         '
@@ -201,10 +201,10 @@ Partial Class Form1
         Me.ExportToolStripMenuItem.Name = "ExportToolStripMenuItem"
         resources.ApplyResources(Me.ExportToolStripMenuItem, "ExportToolStripMenuItem")
         '
-        'BeebdenToolStripMenuItem
+        'BeendenToolStripMenuItem
         '
-        Me.BeebdenToolStripMenuItem.Name = "BeebdenToolStripMenuItem"
-        resources.ApplyResources(Me.BeebdenToolStripMenuItem, "BeebdenToolStripMenuItem")
+        Me.BeendenToolStripMenuItem.Name = "BeendenToolStripMenuItem"
+        resources.ApplyResources(Me.BeendenToolStripMenuItem, "BeendenToolStripMenuItem")
         '
         'TSBändern
         '

@@ -14,7 +14,6 @@ Module MSprache
     Public TranslationTexts(2, 400) As String, TranslationKeys(400) As String
 
     Sub LadeSprache()
-        Dim ss As String = CultureInfo.CurrentCulture.TwoLetterISOLanguageName
         Try
             Dim ci As CultureInfo = New CultureInfo("de")
             System.Threading.Thread.CurrentThread.CurrentUICulture = ci
@@ -24,22 +23,22 @@ Module MSprache
 
     End Sub
 
-    Sub LadesAusgewählteSprach()
+    Sub LadeAusgewählteSprache()
         Dim ci As CultureInfo = New CultureInfo(My.Settings.Sprache)
         System.Threading.Thread.CurrentThread.CurrentUICulture = ci
     End Sub
 
 
     Sub SprachTxt(ByVal f As String)
-        Dim wa() As String, pfad As String
+        Dim Zeilen() As String, Zeile As String
         ' Lines are split on CR only. The LF that follows stays at the start of the next line and
         ' is removed by Trim.
-        wa = f.Split(vbCr)
+        Zeilen = f.Split(vbCr)
         Try
-            For i As Integer = 0 To wa.Length - 1
-                pfad = CStr(wa(i))
+            For i As Integer = 0 To Zeilen.Length - 1
+                Zeile = Zeilen(i)
                 Dim s() As String
-                s = pfad.Split(";")
+                s = Zeile.Split(";")
                 ' A line with fewer than three fields is skipped but still uses up its index. More
                 ' than 401 lines overflow the arrays: the message is shown and earlier entries
                 ' stay loaded.

@@ -10,13 +10,13 @@ Module inidatei
     Function GetStringIni(ByVal Section As String, ByVal Key As String, ByVal deflt As String, ByVal slen As Integer, ByVal inidatei As String) As String
         Dim sb As New System.Text.StringBuilder(255)
         ' If the key or file is missing, deflt is returned.
-        Dim i As Integer = GetPrivateProfileString(Section, Key, deflt, sb, slen, inidatei)
+        GetPrivateProfileString(Section, Key, deflt, sb, slen, inidatei)
         Return sb.ToString
     End Function
 
     Public Function PRound(ByVal X As Single, ByVal st As Single) As Single ' Rundet auf die vorgebene Stellenzahl
         Dim y As Single
-        y = CType(-st, Single)
+        y = -st
         ' st is a power of ten, so a negative st keeps decimals. PRound(3.14159, -2) gives
         ' Int(314.659) / 100 = 3.14. Int floors, so -2.5 with st 0 gives -2.
         Return CType(Int(X * (10 ^ y) + 0.5) / 10 ^ y, Single)
