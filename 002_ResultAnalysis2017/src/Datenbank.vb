@@ -174,10 +174,10 @@ Module DatenBank
             Case 0
                 db = New OleDb.OleDbConnection
                 CONNSTRING = Mtrafo.ConStr(Mtrafo.g.AktKonf)
-            Case 1
+            Case MsSqlType
                 db = New OleDb.OleDbConnection
                 CONNSTRING = Mtrafo.ConStr(Mtrafo.g.AktKonf) & ";Connect Timeout=60"
-            Case 2
+            Case MySqlType
                 db = New MySql.Data.MySqlClient.MySqlConnection
                 CONNSTRING = Mtrafo.ConStr(Mtrafo.g.AktKonf) & ";Connect Timeout=60"
             Case Else
@@ -198,7 +198,7 @@ Module DatenBank
             Exit Sub
         End Try
 
-        If Mtrafo.g.SQL(Mtrafo.g.AktKonf) = 2 Then
+        If Mtrafo.g.SQL(Mtrafo.g.AktKonf) = MySqlType Then
             DAtest = New MySql.Data.MySqlClient.MySqlDataAdapter("SELECT * FROM tblVoltechtestid", CONNSTRING)
             DAtest.Fill(ds, "DT_tblVoltechtestid")
             ' Fill and the later lookups spell the table name in different case; a DataSet finds a

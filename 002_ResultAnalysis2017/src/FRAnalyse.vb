@@ -5,7 +5,6 @@ Imports PdfSharp.Pdf
 
 Public Class FRAnalyse
     Dim Gestartet As Boolean
-    Dim Geladen As Boolean
     Dim testnr As Integer
     ''' <summary>
     ''' Holds each result kept by zeig_m_dia, at most 200001.
@@ -13,8 +12,6 @@ Public Class FRAnalyse
     Dim Mf(200000) As Single
 
     Private Sub FRAnalyse_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim pfad$ = Me.Text
-
         testnr = Rsg.Test
         ' While Gestartet is False, assigning text to Misoll1 and KAchse1 below does not trigger a
         ' redraw.
@@ -29,8 +26,6 @@ Public Class FRAnalyse
         g.w2 = inidatei.GetStringIni("franzeige", "dia2_wahl", "0", 255, a.IniDatei)
         g.w3 = inidatei.GetStringIni("franzeige", "dia3_wahl", "0", 255, a.IniDatei)
         g.w4 = inidatei.GetStringIni("franzeige", "dia4_wahl", "0", 255, a.IniDatei)
-
-        Geladen = False
 
         TBTol1.Text = inidatei.GetStringIni("franzeige", "toleranz1", "5", 10, a.IniDatei)
         TBSchritt1.Text = inidatei.GetStringIni("franzeige", "schritt1", "100", 10, a.IniDatei)
@@ -51,7 +46,6 @@ Public Class FRAnalyse
         Else
             TSCgutschlecht.SelectedIndex = 1
         End If
-        Geladen = True
         Gestartet = True
         mneu_Click(sender, e)
         ' This runs after the first redraw, so these series end up active whatever the saved masks
@@ -80,7 +74,7 @@ Public Class FRAnalyse
     Private Sub mneu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSMNeu.Click, TSBNeu.Click
         ' The Static holds per form instance: the saved masks g.w1 and g.w2 are applied on the
         ' first redraw only, and later redraws keep the legend choices.
-        Static i As Boolean
+        Static MaskenGesetzt As Boolean
         Misoll1.Enabled = False
         KAchse1.Enabled = False
 
@@ -90,7 +84,7 @@ Public Class FRAnalyse
         ' zeigdia uses for the histogram centre and the bell curve, and Mf, which it counts.
         zeig_m_dia(testnr, TCH12)
         Call zeigdia(testnr, TCH11)
-        If Not i Then
+        If Not MaskenGesetzt Then
 
             ' Bit n of g.w1 switches series n; g.w1 = 5 activates series 0 and 2.
             TCH11.Series(0).Active = istrue(g.w1, 1)
@@ -106,7 +100,7 @@ Public Class FRAnalyse
             TCH12.Series(2).Active = istrue(g.w2, 4)
             TCH12.Series(3).Active = istrue(g.w2, 8)
 
-            i = True
+            MaskenGesetzt = True
 
         End If
         Misoll1.Enabled = True
@@ -114,9 +108,9 @@ Public Class FRAnalyse
         Me.Enabled = True
 
     End Sub
-    Private Function istrue(xx As Integer, x2 As Integer) As Boolean
+    Private Function istrue(maske As Integer, bit As Integer) As Boolean
 
-        If (xx And x2) Then
+        If (maske And bit) Then
             Return True
         Else
             Return False
@@ -128,7 +122,7 @@ Public Class FRAnalyse
     ''' Sample variance with divisor n - 1: the values 2, 4, 6 give mean 4, variance 4 and sigma 2.
     ''' With one value or none, variance and sigma are 0 and mw is left as it was.
     ''' </summary>
-    Private Sub standartabw(ByVal feld() As Single, ByVal laenge As Single, ByRef sigma As Single, ByRef varianz As Single, ByRef mw As Double)
+    Private Sub standardabw(ByVal feld() As Single, ByVal laenge As Single, ByRef sigma As Single, ByRef varianz As Single, ByRef mw As Double)
         Dim x As Double
 
         Dim i As Single
@@ -163,12 +157,10 @@ Public Class FRAnalyse
     ''' </summary>
     Private Sub gauss(ByRef tc As AxTeeChart.AxTChart, ByVal stdabw As Single, ByVal mittw As Single, ByVal Start As Single, ByVal ende As Single)
         Dim Y2 As Single
-        Dim x0 As Single
-        x0 = mittw
         ' Equal bounds (a centre of zero) would give step 0, which never ends the loop.
         If ende = Start Then Exit Sub
         For i As Double = Start To ende Step (ende - Start) / 100
-            Y2 = CSng(1 / System.Math.Sqrt(2 * System.Math.PI * stdabw) * System.Math.Exp(-((i - x0) ^ 2) / (2 * stdabw ^ 2)))
+            Y2 = CSng(1 / System.Math.Sqrt(2 * System.Math.PI * stdabw) * System.Math.Exp(-((i - mittw) ^ 2) / (2 * stdabw ^ 2)))
             tc.Series(5).AddXY(i, Y2, "", tc.Series(5).Color)
 
         Next
@@ -176,8 +168,6 @@ Public Class FRAnalyse
     Private Sub zeig_m_dia(ByVal nr As Integer, ByVal TC1 As AxTeeChart.AxTChart)
 
         Dim testid As String = ""
-        Dim testnummer As Long
-        Dim adapter1 As New OleDbDataAdapter
         Dim x1 As Double
         Dim Tmin As Double
         Dim Tmax As Double
@@ -185,20 +175,13 @@ Public Class FRAnalyse
         Select Case nr
             Case 1
                 testid = Rsg.TestID
-                testnummer = Rsg.TestNr
             Case 2
                 testid = Rsg.TestID2
-                testnummer = Rsg.TestNr2
             Case 3
                 testid = Rsg.TestID3
-                testnummer = Rsg.TestNr3
             Case 4
                 testid = Rsg.TestID4
-                testnummer = Rsg.TestNr4
         End Select
-        If g.Tempkorr Then
-            testnummer = Rsg.TestNr
-        End If
 
         Dim test As String
         Dim anzerg = DatenBank.DTRun.Rows.Count
@@ -210,38 +193,35 @@ Public Class FRAnalyse
         DatenBank.BSResult.Sort = "Date"
         If DatenBank.BSResult.Count = 0 Then DatenBank.BSTest.Filter = "" : Exit Sub
 
-        Dim x0 As DataRowView
-        x0 = DatenBank.BSTest.Item(0)
-        Dim Units As String = x0.Item("TestUnits")
+        Dim testZeile As DataRowView
+        testZeile = DatenBank.BSTest.Item(0)
+        Dim Units As String = testZeile.Item("TestUnits")
         Dim Eh$ = ""
 
         Dim k1!
-        Dim mnemo As String = x0.Item("TestMnemonic")
-        Dim min As Single = x0.Item("MinLimit")
-        Dim max As Single = x0.Item("MaxLimit")
+        Dim mnemo As String = testZeile.Item("TestMnemonic")
+        Dim min As Single = testZeile.Item("MinLimit")
+        Dim max As Single = testZeile.Item("MaxLimit")
         Grw(nr).MaxLimit = max
         Grw(nr).MinLimit = min
 
         Grw(nr).Sollwert = (max + min) / 2
 
-        Dim x5() As String
-        Dim x6 As String
+        Dim teile() As String
         If Units = "" Then
             Eh = ""
             k1 = 1
         Else
             ' The unit is the second blank-separated word of Wandle's result; with no second word,
-            ' Eh stays empty.
-            x6 = Wandle(Grw(nr).Sollwert, Units, Eh, k1)
-
-            x5 = Split(x6)
-            If (x5.Length > 1) Then
-                Eh = x5(1)
+            ' Eh becomes empty.
+            teile = Split(Wandle(Grw(nr).Sollwert, Units, Eh, k1))
+            If (teile.Length > 1) Then
+                Eh = teile(1)
             Else
                 Eh = ""
             End If
         End If
-        Dim Checktyp As String = x0.Item("Checktype")
+        Dim Checktyp As String = testZeile.Item("Checktype")
 
         test = holmesart(mnemo, Eh)
         Grw(nr).Eh = Units
@@ -273,13 +253,11 @@ Public Class FRAnalyse
             ' TimeValue keeps only the time of day, so results from different days share one day
             ' on the x axis. Only Tmax grows in the loop; Tmin stays at the first grid row's time,
             ' or at 0 if reading it fails.
-            Dim dt As String = Form1.DGRun("Coldate", 0).Value
-            Tmin = TimeValue(dt).ToOADate
+            Tmin = TimeValue(Form1.DGRun("Coldate", 0).Value).ToOADate
             Tmax = Tmin
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        Dim i2 As Integer = 0
         Dim i3 As Integer = Form1.DGRun.RowCount
 
         DatenBank.BSResult.MoveFirst()
@@ -287,26 +265,26 @@ Public Class FRAnalyse
 
 
         For i = 0 To DatenBank.BSResult.Count - 1
-            Dim x9 As DataRowView = DatenBank.BSResult.Item(i)
+            Dim ergebnisZeile As DataRowView = DatenBank.BSResult.Item(i)
             ' 1 drops FAIL rows, -1 drops PASS rows, and any other value keeps all rows.
-            If a.NurGut = 1 And x9("OverallResult").toupper = "FAIL" Then
+            If a.NurGut = 1 And ergebnisZeile("OverallResult").toupper = "FAIL" Then
                 Continue For
-            ElseIf a.NurGut = -1 And x9("OverallResult").toupper = "PASS" Then
+            ElseIf a.NurGut = -1 And ergebnisZeile("OverallResult").toupper = "PASS" Then
                 Continue For
             End If
-            Dim res As Single = x9("result")
+            Dim res As Single = ergebnisZeile("result")
 
 
             'PT100 rechnung
             If Rsg.TempID = testid Then
                 ' Raw results of the temperature test go through PT100 before any correction.
-                res = PT100(res * 1, 100)
+                res = PT100(res, 100)
             End If
 
             If g.Tempkorr Then
                 If Rsg.TempNr <> 0 Then
                     ' lt is the temperature this run's temperature test measured, else g.TM.
-                    Dim tr() As DataRow = DatenBank.DTResult.Select("RunID = '" & x9("RunID") & "' AND TestID = '" & Rsg.TempID & "'")
+                    Dim tr() As DataRow = DatenBank.DTResult.Select("RunID = '" & ergebnisZeile("RunID") & "' AND TestID = '" & Rsg.TempID & "'")
                     lt = If(tr.Length > 0, PT100(tr(0)("Result"), 100), g.TM)
                     res = res * TKorr(lt, g.TK - lt, g.Alpha)
                 Else
@@ -316,15 +294,15 @@ Public Class FRAnalyse
                 End If
             End If
 
-            Dim x8 As Single = res * k1
+            Dim anzeigeWert As Single = res * k1
             ' Mf takes the result before scaling by k1, so the spread figures are in base units
-            ' while the chart shows x8.
+            ' while the chart shows anzeigeWert.
             Mf(i4) = res   'für Spread lern
 
             i4 += 1
 
-            x1 = TimeValue(x9("date")).ToOADate
-            TC1.Series(0).AddXY(x1, x8, "", TC1.Series(0).Color)
+            x1 = TimeValue(ergebnisZeile("date")).ToOADate
+            TC1.Series(0).AddXY(x1, anzeigeWert, "", TC1.Series(0).Color)
             If Grw(nr).MaxWert < res Then Grw(nr).MaxWert = res
             If Grw(nr).MinWert > res Then Grw(nr).MinWert = res
             If (Rsg.Korrart > 0) Then
@@ -335,7 +313,7 @@ Public Class FRAnalyse
             DatenBank.BSResult.MoveNext()
         Next
         TSsl1.Text = MSprache.GetLingu("Anzahl") & ": " & Format(i4, "")
-        standartabw(Mf, i4, Grw(nr).Stdabw, Grw(nr).varianz, Grw(nr).Mittw)
+        standardabw(Mf, i4, Grw(nr).Stdabw, Grw(nr).varianz, Grw(nr).Mittw)
         ' Median of the same readings: the middle one, or the mean of the two middle ones.
         Dim sortiert() As Single = Mf.Take(i4).OrderBy(Function(v) v).ToArray
         Grw(nr).Median = If(i4 = 0, 0, (sortiert((i4 - 1) \ 2) + sortiert(i4 \ 2)) / 2)
@@ -370,33 +348,33 @@ Public Class FRAnalyse
         ' block is skipped and the previous figures in Grw(nr) are shown.
         If Grw(nr).Stdabw <> 0 Then
             Grw(nr).CP = (max - min) / (6 * Grw(nr).Stdabw)
-            Dim x10 As Single = Grw(nr).Mittw - min
-            Dim x11 As Single = max - Grw(nr).Mittw
+            Dim abstandMin As Single = Grw(nr).Mittw - min
+            Dim abstandMax As Single = max - Grw(nr).Mittw
 
-            If x10 > x11 Then
-                Grw(nr).CPk = x11 / (3 * Grw(nr).Stdabw)
+            If abstandMin > abstandMax Then
+                Grw(nr).CPk = abstandMax / (3 * Grw(nr).Stdabw)
             Else
-                Grw(nr).CPk = x10 / (3 * Grw(nr).Stdabw)
+                Grw(nr).CPk = abstandMin / (3 * Grw(nr).Stdabw)
             End If
             Grw(nr).CPo = (max - Grw(nr).Mittw) / (6 * Grw(nr).Stdabw)
             Grw(nr).CPu = (Grw(nr).Mittw - min) / (6 * Grw(nr).Stdabw)
             Grw(nr).CPi = Nothing
-            Grw(nr).CPm = (max - min) / (6 * Math.Sqrt((CDbl(Grw(nr).Stdabw) ^ 2) + CDbl((Grw(nr).Mittw - Grw(nr).Sollwert / k1) ^ 2)))
+            Grw(nr).CPm = (max - min) / (6 * Math.Sqrt((Grw(nr).Stdabw ^ 2) + (Grw(nr).Mittw - Grw(nr).Sollwert / k1) ^ 2))
         End If
-        Dim mm As String = ""
-        Dim x12 As New Double
+        Dim einheit As String = ""
+        Dim faktor As Double
 
-        TB1Std.Text = Wandle(Grw(nr).Stdabw, Units, mm, x12, True)
+        TB1Std.Text = Wandle(Grw(nr).Stdabw, Units, einheit, faktor, True)
 
 
-        TB1stdEh.Text = mm
+        TB1stdEh.Text = einheit
         TB1Var.Text = Grw(nr).varianz.ToString("f3")
-        TB1Mitt.Text = Wandle(Grw(nr).Mittw, Units, mm, x12, True)
-        TB1MitEh.Text = mm
-        TB1min.Text = Wandle(Grw(nr).MinWert.ToString, Units, mm, x12, True)
-        TB1MinEh.Text = mm
-        TB1max.Text = Wandle(Grw(nr).MaxWert, Units, mm, x12, True)
-        TB1MaxEh.Text = mm
+        TB1Mitt.Text = Wandle(Grw(nr).Mittw, Units, einheit, faktor, True)
+        TB1MitEh.Text = einheit
+        TB1min.Text = Wandle(Grw(nr).MinWert.ToString, Units, einheit, faktor, True)
+        TB1MinEh.Text = einheit
+        TB1max.Text = Wandle(Grw(nr).MaxWert, Units, einheit, faktor, True)
+        TB1MaxEh.Text = einheit
         TB1Cp.Text = Format(Grw(nr).CP, "####0.000")
         TB1Cpk.Text = Format(Grw(nr).CPk, "####0.000")
         TB1Cpo.Text = Format(Grw(nr).CPo, "0.0000")
@@ -410,16 +388,11 @@ Public Class FRAnalyse
     Private Sub zeigdia(ByVal nr As Integer, ByVal TC1 As AxTeeChart.AxTChart)
 
         Dim mrar(64000) As Single
-        Dim difflim As Boolean
-        Dim anz&
-        Dim Mittelwert#
-        Dim mfeld(200001) As Single
+        Dim gefunden As Boolean
         Dim units$, mnemonic$, min$, max$
         Dim test1$ = ""
         Dim testid$ = ""
-        Dim adapter1 As New OleDbDataAdapter
         Dim anzdia%
-        Dim testnummer As Long
         Dim test As String
         Dim eh$ = ""
         Dim k1!
@@ -429,26 +402,21 @@ Public Class FRAnalyse
         Dim i1 As Integer
         Dim toleranz As String = TBTol1.Text
         If Not IsNumeric(toleranz) Then toleranz = "0"
-        If Not IsNumeric(toleranz) Then toleranz = "0"
         Dim schritt$ = TBSchritt1.Text
         If Not IsNumeric(schritt) Then schritt = "0"
         Select Case nr
             Case 1
                 testid = Rsg.TestID
-                testnummer = Rsg.TestNr
                 test1 = Rsg.TestID.Trim
 
             Case 2
                 testid = Rsg.TestID2
-                testnummer = Rsg.TestNr2
                 test1 = Rsg.TestID2.Trim
             Case 3
                 testid = Rsg.TestID3
-                testnummer = Rsg.TestNr3
                 test1 = Rsg.TestID3.Trim
             Case 4
                 testid = Rsg.TestID4
-                testnummer = Rsg.TestNr4
                 test1 = Rsg.TestID4.Trim
         End Select
 
@@ -459,13 +427,13 @@ Public Class FRAnalyse
         End If
         Dim itemp As Integer
         For itemp = 0 To DatenBank.DTResult.Rows.Count - 1
-            difflim = False
+            gefunden = False
             If DatenBank.DTResult.Rows(itemp)("TESTID").trim = test1 Then
-                difflim = True
+                gefunden = True
                 Exit For
             End If
         Next
-        If (difflim = False) Then
+        If (gefunden = False) Then
             MsgBox(MSprache.GetLingu("mineins"))
             Exit Sub
         End If
@@ -502,9 +470,9 @@ Public Class FRAnalyse
         If CSng(schritt) <= 0 Then
             schritt = "100"
         End If
-        Dim x As Integer = CInt(CSng(schritt))
-        If x > 1000 Then
-            x = 1000
+        Dim klassen As Integer = CInt(CSng(schritt))
+        If klassen > 1000 Then
+            klassen = 1000
         End If
         ' The value is written back so the box shows the tolerance actually used, which the save
         ' menu then writes to the ini file.
@@ -514,34 +482,27 @@ Public Class FRAnalyse
             k1 = 1
             eh$ = ""
         Else
-            Dim x1$ = Wandle(CSng(Format(Grw(nr).Sollwert, "")), units, eh$, k1)
-            Dim x2$() = Split(x1$)
-            If (x2.Length > 1) Then
-                eh$ = x2(1)
+            Dim teile$() = Split(Wandle(CSng(Format(Grw(nr).Sollwert, "")), units, eh$, k1))
+            If (teile.Length > 1) Then
+                eh$ = teile(1)
             Else
                 eh$ = ""
             End If
 
         End If
 
-        anz = DatenBank.DTResult.Rows.Count
-
-        d2 = anz
+        d2 = DatenBank.DTResult.Rows.Count
 
         Checktyp = DatenBank.DRV.Item("CheckType")
 
         test = Trim(mnemonic) + " - " & holmesart(mnemonic, eh$)
-        Dim s24 = MSprache.GetLingu("minw")
-        Dim s25 = MSprache.GetLingu("maxw")
-        Dim s21 As String = test & "  -  " & s24 & " " & (min * k1) & eh$ & " " & s25 & " " & (max * k1) & eh$ & " - " & Checktyp
+        Dim kopfText As String = test & "  -  " & MSprache.GetLingu("minw") & " " & (min * k1) & eh$ & " " & MSprache.GetLingu("maxw") & " " & (max * k1) & eh$ & " - " & Checktyp
 
         a.Test = test
-        TSTB1.Text = s21
+        TSTB1.Text = kopfText
         TSTB1.Visible = True
         TC1.Header.Text(0) = MSprache.GetLingu("vertmeasswert") & " :" & test
-        Mittelwert = Grw(nr).Mittw
 
-        Dim prozent As Single
         Dim xachse As Single
         Dim mit As Single
         Dim prozsoll As Single
@@ -551,25 +512,21 @@ Public Class FRAnalyse
         Select Case Misoll1.SelectedIndex
             Case -1, 0
                 'Soll/Mittelwert/anzahl
-                prozent = 0
-                xachse = CDbl(Grw(nr).Mittw)
+                xachse = Grw(nr).Mittw
 
                 prozsoll = 0
             Case 1
                 'Soll/Mittelwert/%
-                prozent = 0
-                xachse = Mittelwert
+                xachse = Grw(nr).Mittw
                 prozsoll = 1
 
             Case 2
                 'Soll/soll/anzahl
-                prozent = 1
                 xachse = Grw(nr).Sollwert
                 prozsoll = 0
 
             Case 3
                 'Soll/soll/%
-                prozent = 1
                 xachse = Grw(nr).Sollwert
                 prozsoll = 1
 
@@ -586,7 +543,7 @@ Public Class FRAnalyse
         For a0 = 0 To 5
             TC1.Series(a0).Clear()
         Next
-        TC1.Series(0).asBar.BarWidth = (1 / x * 250)
+        TC1.Series(0).asBar.BarWidth = (1 / klassen * 250)
         TC1.Series(1).asBar.BarWidth = 5
         TC1.Series(2).asBar.BarWidth = 5
         TC1.Series(3).asBar.BarWidth = 5
@@ -605,9 +562,6 @@ Public Class FRAnalyse
         End If
 
         TC1.Legend.ResizeChart = True
-
-        Dim MaxWert! = -99999
-        Dim MinWert! = 9999
 
         Dim y2$ = "Date >= '" & Form1.DGRun("Coldate", 0).Value
 
@@ -631,12 +585,11 @@ Public Class FRAnalyse
             i2 = i2 + 1
 
             i1 = 0
-            Dim difflim1 As Boolean = False
             ' Each kept result goes into the first bin whose upper edge exceeds its deviation mit.
-            ' With toleranz 10 and x = 100 the step is 0.2, so mit = 1.3 lands in bin 58 (edge
+            ' With toleranz 10 and klassen = 100 the step is 0.2, so mit = 1.3 lands in bin 58 (edge
             ' 1.4). Deviations at or above the last edge are counted in no bin. When xachse is 0,
             ' mit keeps its previous value.
-            For liminc = (-1 * prozdefault) To prozdefault Step (2 * prozdefault / x)
+            For liminc = (-1 * prozdefault) To prozdefault Step (2 * prozdefault / klassen)
                 i1 += 1
 
                 If Not (xachse = 0) Then
@@ -645,26 +598,23 @@ Public Class FRAnalyse
 
                 If mit < liminc Then
                     mrar(i1) = mrar(i1) + 1
-                    difflim1 = True
 
                     Exit For
                 End If
             Next
-            mfeld(i2) = res
-
 
         Next
         ' The percentage is taken of all DTResult rows (d2), including rows skipped by the
         ' pass/fail filter.
         If prozsoll <> 0 Then
-            For lim2 = 1 To x
+            For lim2 = 1 To klassen
                 mrar(lim2) = mrar(lim2) / d2 * 100
             Next
         End If
 
-        ' mw1 converts percent to units: with xachse 5.0 one percent is 0.05, so the bin edge -10
-        ' sits at 4.5.
-        Dim mw1 = xachse / 100
+        ' einProzent converts percent to units: with xachse 5.0 one percent is 0.05, so the bin
+        ' edge -10 sits at 4.5.
+        Dim einProzent = xachse / 100
         ' The bell curve is drawn only on the measured-value axis and with a nonzero sigma;
         ' otherwise series 5 stays empty.
         If Grw(nr).Stdabw <> 0 And anzdia% = 1 Then
@@ -677,11 +627,11 @@ Public Class FRAnalyse
         i1 = 0
         Dim mrmax As Single = 0
         ' This loop must step exactly like the binning loop above, so that point i1 shows bin i1.
-        For lim2 = (-1 * prozdefault) To prozdefault Step (2 * prozdefault / x)
+        For lim2 = (-1 * prozdefault) To prozdefault Step (2 * prozdefault / klassen)
             i1 += 1
 
             If anzdia% Then
-                TC1.Series(0).AddXY(CSng(xachse + lim2 * mw1) * k1, mrar(i1), "", TC1.Series(0).Color)
+                TC1.Series(0).AddXY((xachse + lim2 * einProzent) * k1, mrar(i1), "", TC1.Series(0).Color)
             Else
                 TC1.Series(0).AddXY(lim2, mrar(i1), "", TC1.Series(0).Color)
             End If
@@ -697,13 +647,13 @@ Public Class FRAnalyse
 
 
             If (anzdia% <> 0) Then
-                TC1.Axis.Bottom.Minimum = xachse + (prozdefault * mw1) * -1
-                TC1.Axis.Bottom.Maximum = xachse + prozdefault * mw1
-                TC1.Axis.Bottom.Minimum = xachse + (prozdefault * mw1) * -1
+                TC1.Axis.Bottom.Minimum = xachse + (prozdefault * einProzent) * -1
+                TC1.Axis.Bottom.Maximum = xachse + prozdefault * einProzent
+                TC1.Axis.Bottom.Minimum = xachse + (prozdefault * einProzent) * -1
                 ' The limit, nominal and mean markers are single bars at 70 % of the tallest bin.
                 TC1.Series(1).AddXY(CDbl(min) * k1, mrmax * 0.7, "", TC1.Series(1).Color)
                 TC1.Series(3).AddXY(CDbl(max) * k1, mrmax * 0.7, "", TC1.Series(3).Color)
-                TC1.Series(2).AddXY(CDbl((Grw(nr).Sollwert * k1)), mrmax * 0.7, "", TC1.Series(2).Color)
+                TC1.Series(2).AddXY(Grw(nr).Sollwert * k1, mrmax * 0.7, "", TC1.Series(2).Color)
                 TC1.Series(4).AddXY(Grw(nr).Mittw * k1, mrmax * 0.7, "", TC1.Series(4).Color)
             Else
                 TC1.Axis.Bottom.Minimum = prozdefault * -1
@@ -739,7 +689,7 @@ Public Class FRAnalyse
     End Sub
 
 
-    Private Sub TCH11_OnClickLegend(ByVal sender As Object, ByVal e As AxTeeChart.ITChartEvents_OnClickLegendEvent) Handles TCH11.OnClickLegend, TCH12.OnClickLegend
+    Private Sub TCH_OnClickLegend(ByVal sender As Object, ByVal e As AxTeeChart.ITChartEvents_OnClickLegendEvent) Handles TCH11.OnClickLegend, TCH12.OnClickLegend
         Dim i As Integer
 
         Select Case sender.name
@@ -756,34 +706,34 @@ Public Class FRAnalyse
         End Select
     End Sub
 
-    Private Sub TCH12_OnDblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TCH12.OnDblClick, TCH11.OnDblClick
+    Private Sub TCH_OnDblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TCH12.OnDblClick, TCH11.OnDblClick
         sender.showeditor()
     End Sub
 
     Private Sub AuswahlSpeichernToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AuswahlSpeichernToolStripMenuItem.Click
-        Dim x(4) As Integer
+        Dim maske(4) As Integer
 
         For i = 0 To TCH11.SeriesCount - 1
             ' This is the same sum as in the legend handler: with series 0 and 2 active the mask
             ' is 1 + 4 = 5. Only the first four series of TCH12 are read.
-            x(1) = x(1) + CInt(TCH11.Series(i).Active) * (-2 ^ i)
-            x(3) = x(3) + CInt(TCH11.Series(i).Active) * (-2 ^ i)
+            maske(1) = maske(1) + CInt(TCH11.Series(i).Active) * (-2 ^ i)
+            maske(3) = maske(3) + CInt(TCH11.Series(i).Active) * (-2 ^ i)
             If i < 4 Then
-                x(2) = x(2) + CInt(TCH12.Series(i).Active) * (-2 ^ i)
-                x(4) = x(4) + CInt(TCH12.Series(i).Active) * (-2 ^ i)
+                maske(2) = maske(2) + CInt(TCH12.Series(i).Active) * (-2 ^ i)
+                maske(4) = maske(4) + CInt(TCH12.Series(i).Active) * (-2 ^ i)
             End If
         Next
 
-        inidatei.WriteStringIni("franzeige", "dia1_wahl", CStr(x(1)), a.IniDatei)
-        inidatei.WriteStringIni("franzeige", "dia2_wahl", CStr(x(2)), a.IniDatei)
+        inidatei.WriteStringIni("franzeige", "dia1_wahl", CStr(maske(1)), a.IniDatei)
+        inidatei.WriteStringIni("franzeige", "dia2_wahl", CStr(maske(2)), a.IniDatei)
         inidatei.WriteStringIni("franzeige", "toleranz1", TBTol1.Text, a.IniDatei)
         inidatei.WriteStringIni("franzeige", "schritt1", TBSchritt1.Text, a.IniDatei)
         inidatei.WriteStringIni("franzeige", "xachse", KAchse1.Text, a.IniDatei)
         inidatei.WriteStringIni("franzeige", "misoll", Misoll1.Text, a.IniDatei)
         ' dia3_wahl and dia4_wahl are written only when anzahl_dia is 2.
         If anzahl_dia = 2 Then
-            inidatei.WriteStringIni("franzeige", "dia3_wahl", CStr(x(3)), a.IniDatei)
-            inidatei.WriteStringIni("franzeige", "dia4_wahl", CStr(x(4)), a.IniDatei)
+            inidatei.WriteStringIni("franzeige", "dia3_wahl", CStr(maske(3)), a.IniDatei)
+            inidatei.WriteStringIni("franzeige", "dia4_wahl", CStr(maske(4)), a.IniDatei)
         End If
     End Sub
 
@@ -846,7 +796,6 @@ Public Class FRAnalyse
         Gfx = XGraphics.FromPdfPage(page, XGraphicsUnit.Millimeter)
 
 
-        Dim x As New XPen(XColor.FromArgb(255, 0, 0))
         Dim ffff As New XFont("Verdana", 20, XFontStyleEx.Bold)
         Dim pfad$
         pfad$ = a.Datapath + "\Chart1.jpeg"

@@ -33,7 +33,6 @@ Public Class FRVerbindung
     ''' Fills all three tabs from ConStr(1..3), then checks the tables of the active profile.
     ''' </summary>
     Public Sub VerbZeiKetAnzeigen()
-        Dim tmp As String = ""
         ' AktKonf is 1-based and TabPages is 0-based, so AktKonf must be 1 to 3. Any other value
         ' throws here.
         TabControl1.SelectedTab = TabControl1.TabPages(g.AktKonf - 1)
@@ -185,28 +184,28 @@ Public Class FRVerbindung
         ' An empty connection string means the profile is not configured.
         If ConStr(g.AktKonf) = "" Then Exit Sub 'wenn keine verbindungszeichenkette, nicht suchen
 
-        Dim A31 As Object
+        Dim verbindung As Object
         Try
-            ' A31 is declared as Object, so the calls below are late bound and work for both
+            ' verbindung is declared as Object, so the calls below are late bound and work for both
             ' OleDbConnection and MySqlConnection. Types 0 and 3 are handled the same way.
             Select Case g.SQL(g.AktKonf)
                 Case 0 '"Access"
-                    A31 = New OleDbConnection
-                    A31.ConnectionString = ConStr(g.AktKonf)
-                    A31.Open()
-                Case 1 'sqlserver
-                    A31 = New OleDbConnection
+                    verbindung = New OleDbConnection
+                    verbindung.ConnectionString = ConStr(g.AktKonf)
+                    verbindung.Open()
+                Case MsSqlType
+                    verbindung = New OleDbConnection
                     ' Gives SQL Server 30 seconds to connect.
-                    A31.ConnectionString = ConStr(g.AktKonf) & ";Connect Timeout =30"
-                    A31.Open()
-                Case 2 'mysql
-                    A31 = New MySqlConnection
-                    A31.ConnectionString = ConStr(g.AktKonf)
-                    A31.Open()
+                    verbindung.ConnectionString = ConStr(g.AktKonf) & ";Connect Timeout =30"
+                    verbindung.Open()
+                Case MySqlType
+                    verbindung = New MySqlConnection
+                    verbindung.ConnectionString = ConStr(g.AktKonf)
+                    verbindung.Open()
                 Case Else ' 3
-                    A31 = New OleDbConnection
-                    A31.ConnectionString = ConStr(g.AktKonf)
-                    A31.Open()
+                    verbindung = New OleDbConnection
+                    verbindung.ConnectionString = ConStr(g.AktKonf)
+                    verbindung.Open()
             End Select
         Catch ex As Exception
             ' After a failed open the grid and the INI file stay unchanged.
@@ -221,8 +220,8 @@ Public Class FRVerbindung
         DG1.Item(0, 2).Value = "TBLVoltechTestID"
         DG1.Item(0, 3).Value = "TBLVoltechresults"
         DG1.Item(0, 4).Value = "TBLProgID"
-        Dim dt As DataTable = A31.GetSchema("Tables")
-        A31.Close()
+        Dim dt As DataTable = verbindung.GetSchema("Tables")
+        verbindung.Close()
         For i = 0 To 4
             DG1.Item(1, i).Value = "--"
         Next i
@@ -291,32 +290,30 @@ Public Class FRVerbindung
     End Sub
     Private Sub ServerAuswählenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ServerAuswählenToolStripMenuItem.Click
         'Sub neue Datenverbindung erstellen
-        Dim a31 As ADODB.Connection
-        a31 = New ADODB.Connection
+        Dim verbindung As ADODB.Connection
+        verbindung = New ADODB.Connection
         ' A new connection brings no string; the profile stays as it is then.
-        If a31.ConnectionString = "" Then Exit Sub
-        ConStr(g.AktKonf) = (a31.ConnectionString)
+        If verbindung.ConnectionString = "" Then Exit Sub
+        ConStr(g.AktKonf) = (verbindung.ConnectionString)
         ' The type is set before VerbZeiKetAnzeigen so that the combo box shows SQL Server.
-        g.SQL(g.AktKonf) = 1
+        g.SQL(g.AktKonf) = MsSqlType
         VerbZeiKetAnzeigen()
         WriteStringIni("allg", "constr" & g.AktKonf, ConStr(g.AktKonf), a.IniDatei)
         WriteStringIni("allg", "sql" & g.AktKonf, g.SQL(g.AktKonf), a.IniDatei)
     End Sub
     Private Sub NeueMysqlDatenbankToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeueMysqlDatenbankToolStripMenuItem.Click
-        Dim mdb As String = InputBox("Name der Datenbank")
-        If ErstelleMysqlDB(mdb) Then MsgBox("Datenbank " & mdb & " erzeugt")
+        Dim dbName As String = InputBox("Name der Datenbank")
+        If ErstelleMysqlDB(dbName) Then MsgBox("Datenbank " & dbName & " erzeugt")
         VerbZeiKetAnzeigen()
     End Sub
     Private Function ErstelleMysqlDB(dbname As String) As Boolean
-        Dim s1 As String
         Try
             ' Embedded backticks are doubled, so the name a`b becomes `a``b`.
             Dim qname As String = "`" & Replace(dbname, "`", "``") & "`"
-            s1 = "CREATE DATABASE " & (qname) & " ;"
             Adocon.Open(ConStr(g.AktKonf))
             ' Any failure skips the remaining statements and shows its message. ConStr and g.dbname
             ' change only if every statement ran.
-            Adocon.Execute(s1)
+            Adocon.Execute("CREATE DATABASE " & qname & " ;")
             Adocon.Close()
             Adocon.Open()
             Adocon.Execute("USE " & qname & " ; ")
@@ -347,9 +344,9 @@ Public Class FRVerbindung
 
     End Function
     Private Sub NeueMSToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeueMSToolStripMenuItem.Click
-        Dim mdb As String = InputBox("Name der Datenbank")
-        ErstelleSQLDB(mdb)
-        MsgBox("Datenbank " & mdb & " erzeugt")
+        Dim dbName As String = InputBox("Name der Datenbank")
+        ErstelleSQLDB(dbName)
+        MsgBox("Datenbank " & dbName & " erzeugt")
         VerbZeiKetAnzeigen()
     End Sub
     ''' <summary>
@@ -357,13 +354,11 @@ Public Class FRVerbindung
     ''' shown.
     ''' </summary>
     Private Sub ErstelleSQLDB(dbname As String)
-        Dim s1 As String
         ' Embedded closing brackets are doubled, so the name a]b becomes [a]]b].
         Dim qname As String = "[" & Replace(dbname, "]", "]]") & "]"
 
-        s1 = "CREATE DATABASE " & (qname) & ";"
         Adocon.Open(ConStr(g.AktKonf))
-        Adocon.Execute(s1)
+        Adocon.Execute("CREATE DATABASE " & qname & ";")
         Adocon.Close()
         Adocon.Open()
         Adocon.Execute("USE " & qname & " ; ")
@@ -401,11 +396,8 @@ Public Class FRVerbindung
         Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handler serves TSBSQLErzeugen.
-    ''' </summary>
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles TSBSQLErzeugen.Click
-        ErselleSQL()
+    Private Sub TSBSQLErzeugen_Click(sender As Object, e As EventArgs) Handles TSBSQLErzeugen.Click
+        ErstelleSQL()
 
     End Sub
     ''' <summary>
@@ -414,7 +406,7 @@ Public Class FRVerbindung
     ''' server srv, login u, password p, database db and the other boxes empty: c1 is
     ''' "Server=srv;UID=u;Pwd=p;Initial Catalog=db".
     ''' </summary>
-    Private Sub ErselleSQL()
+    Private Sub ErstelleSQL()
         Dim c1 As String = ""
         Dim c2 As String = ""
         Select Case g.AktKonf
@@ -437,10 +429,10 @@ Public Class FRVerbindung
                     Case 0 ' Access
                         c1 += ("Data Source=" & TBDatabase1.Text)
                         c2 += ("Data Source=" & TBDatabase1.Text)
-                    Case 1 'Sql
+                    Case MsSqlType
                         c1 += ("Initial Catalog=" & TBDatabase1.Text)
                         c2 += ("Initial Catalog=" & TBDatabase1.Text)
-                    Case 2 'MySql
+                    Case MySqlType
                         c1 += ("database=" & TBDatabase1.Text)
                         c2 += ("database=" & TBDatabase1.Text)
                 End Select

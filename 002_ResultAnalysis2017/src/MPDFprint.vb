@@ -8,8 +8,6 @@ Module MPDFprint
         Dim T As String
         Dim S() As String
         Dim t3() As String
-        Dim X2 As Single
-        Dim y2 As Single
         Dim I As Integer
         Dim Stift As XPen
         Dim fs As FileStream
@@ -116,8 +114,7 @@ Module MPDFprint
                     Case "drawwidth"
                         PD.DrawWidth = w(1)
                     Case "rechteck", "recktangle"
-                        Dim rechteck As String = T.Substring(Ap(0), T.Length - Ap(0))
-                        t3 = rechteck.Split(",")
+                        t3 = T.Substring(Ap(0), T.Length - Ap(0)).Split(",")
                         ' A leading ">" makes the value an offset added to the current position,
                         ' and "<" one subtracted from it. Anything else is an absolute value.
                         If t3(0).Substring(0, 1) = ">" Then
@@ -141,8 +138,7 @@ Module MPDFprint
                         PD.Ax += PD.w
                         PD.Ay += PD.H
                     Case "linie"
-                        Dim linie As String = w(1)
-                        t3 = linie.Split(",")
+                        t3 = w(1).Split(",")
                         If t3(0).Substring(0, 1) = ">" Then
                             PD.Ax = Val(t3(0).Substring(1)) + PD.Ax
                         ElseIf t3(0).Substring(0, 1) = "<" Then
@@ -175,12 +171,9 @@ Module MPDFprint
 
                         Stift = New XPen(PD.Color, PD.DrawWidth)
                         Gfx.DrawLine(Stift, PD.Ax, PD.Ay, PD.AX2, PD.AY2)
-                        ' The end point of the last line drawn is kept in X2 and y2.
-                        X2 = PD.AX2
-                        y2 = PD.AY2
                     Case "endtext"
                         ' Text is drawn from the character after "=" on, using a fixed brown brush.
-                        Gfx.DrawString(T.Substring(Ap(0)).ToString, PD.Font, XBrushes.Brown, PD.Ax, PD.Ay)
+                        Gfx.DrawString(T.Substring(Ap(0)), PD.Font, XBrushes.Brown, PD.Ax, PD.Ay)
                 End Select
             Else
                 ' The pieces are cleared so that field text from the previous line cannot carry
@@ -237,12 +230,12 @@ Module MPDFprint
                         PD.t = PD.T1 & feld(PD.S1) & PD.T2
                     End If
                 End If
-                Dim S2 As New XSize
+                Dim groesse As XSize
                 PD.Brush = New XSolidBrush(PD.Color)
                 Gfx.DrawString(PD.t, PD.Font, PD.Brush, PD.Ax, PD.Ay)
-                S2 = (Gfx.MeasureString(PD.t, PD.Font))
+                groesse = (Gfx.MeasureString(PD.t, PD.Font))
                 ' Ax advances by the drawn width so the next text line continues to its right.
-                PD.Ax += S2.Width
+                PD.Ax += groesse.Width
             End If
         Next
 
@@ -365,20 +358,20 @@ Module MPDFprint
     ''' </summary>
     Public Sub Print(ByVal t As String, ByVal x As String, ByVal y As String)
         Dim Sp As String
-        Dim S2 As XSize
+        Dim groesse As XSize
         Sp = x.Substring(0, 1)
         ' The text is measured before it is positioned, because centring and right-alignment need
         ' its width.
-        S2 = Gfx.MeasureString(t, PD.Font)
+        groesse = Gfx.MeasureString(t, PD.Font)
         Select Case Sp
             Case ">"
                 PD.AX = PD.AX + x.Substring(1)
             Case "|"
                 PD.AX = x.Substring(1)
-                PD.AX = PD.AX - (S2.Width / 2)
+                PD.AX = PD.AX - (groesse.Width / 2)
             Case "R"
                 PD.AX = x.Substring(1)
-                PD.AX = PD.AX - (S2.Width)
+                PD.AX = PD.AX - (groesse.Width)
             Case Else
                 PD.AX = x
 
@@ -392,7 +385,7 @@ Module MPDFprint
             PD.AY = y
         End If
         Gfx.DrawString(t, PD.Font, PD.Brush, PD.AX, PD.AY)
-        PD.AX += S2.Width
+        PD.AX += groesse.Width
 
     End Sub
 End Module

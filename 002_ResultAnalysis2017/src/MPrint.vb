@@ -103,12 +103,10 @@ Module MPrint
         Dim t As String()
         Dim mk2 As mk2
         Dim fontDraw As Font
-        Dim fontDrawM As Font
         Dim par(8) As Integer
         Dim x1 As Single
         Dim y1 As Single
         fontDraw = New Font("Arial", 10)
-        fontDrawM = New Font("Arial", 18)
 
         ' Every call, including an included [file], resets the font to Arial 12. The fontname,
         ' FontSize, FontBold, colour and cursor values in P carry over, so after an include
@@ -160,17 +158,17 @@ Module MPrint
                         P.fontname = Line.Substring(par(0), Line.Length - par(0) - 1)
                         P.Font.Dispose()
                         If P.FontBold = 1 Then
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Bold)
                         Else
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Regular)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Regular)
                         End If
                     Case "fontsize"
                         P.FontSize = CInt(Line.Substring(par(0), Line.Length - par(0) - 1))
                         P.Font.Dispose()
                         If P.FontBold = 1 Then
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Bold)
                         Else
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Regular)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Regular)
                         End If
                     Case "fontbold"
                         P.FontBold = CInt(Line.Substring(par(0), Line.Length - par(0) - 1))
@@ -178,19 +176,17 @@ Module MPrint
                         If P.FontSize = 0 Then P.FontSize = 10
                         P.Font.Dispose()
                         If P.FontBold = 1 Then
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Bold)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Bold)
                         Else
-                            P.Font = New System.Drawing.Font(P.fontname, CType(P.FontSize, Single), FontStyle.Regular)
+                            P.Font = New System.Drawing.Font(P.fontname, P.FontSize, FontStyle.Regular)
                         End If
                     Case "drawwidth"
                         ' CSng parses with the current culture. The coordinates below use Val,
                         ' which always expects a period as the decimal separator.
                         P.DrawWidth = CSng(Line.Substring(par(0), Line.Length - par(0) - 1))
                     Case "recktangle", "rechteck"               ' rechteck
-                        Dim par2 As String
                         Dim Stift As Pen
-                        par2 = Line.Substring(par(0), Line.Length - par(0) - 1)
-                        t = par2.Split(","c)
+                        t = Line.Substring(par(0), Line.Length - par(0) - 1).Split(","c)
                         ' A relative marker is the first character of x or y, and the number
                         ' follows it. A field without a marker is absolute. Val reads the leading
                         ' number and yields 0 when there is none.
@@ -218,10 +214,8 @@ Module MPrint
                         P.AX += P.w
                         P.AY += P.H
                     Case "linie"
-                        Dim par2 As String
                         Dim Stift As Pen
-                        par2 = Line.Substring(par(0), Line.Length - par(0) - 1)
-                        t = par2.Split(","c)
+                        t = Line.Substring(par(0), Line.Length - par(0) - 1).Split(","c)
                         ' In all four fields the number starts at the second character.
                         If t(0).Substring(0, 1) = ">" Then
                             P.AX = CType(Val(t(0).Substring(1)) + P.AX, Integer)
@@ -263,10 +257,8 @@ Module MPrint
                     Case "endtext"
                         ' x1 and y1 are never assigned, so this text is drawn at 0,0 in brown
                         ' Arial 10 regardless of P. The text runs from after "=" to before "]".
-                        e.Graphics.DrawString(Line.Substring(par(0), Line.Length - par(0) - 1).ToString, fontDraw, Brushes.Brown, x1, y1)
+                        e.Graphics.DrawString(Line.Substring(par(0), Line.Length - par(0) - 1), fontDraw, Brushes.Brown, x1, y1)
                     Case "format"
-                        Dim lines() As String
-                        lines = Line.Split(";"c)
                 End Select
             Else
                 P.T1 = ""
@@ -325,7 +317,7 @@ Module MPrint
                     End If
                 Else
                 End If
-                Dim siz As New SizeF
+                Dim siz As SizeF
                 Dim brush As New System.Drawing.SolidBrush(P.Color)
                 e.Graphics.DrawString(P.T, P.Font, brush, P.AX, P.AY)
                 brush.Dispose()
@@ -338,16 +330,13 @@ Module MPrint
         Finally
             r.Close()
             fontDraw.Dispose()
-            fontDrawM.Dispose()
         End Try
     End Sub
 
     Public Function Feld(ByVal Text As String) As String
         ' Tokens match case-insensitively. Unknown ones come back unchanged, brackets included,
         ' and print literally.
-        Dim t As String = UCase(Text)
-
-        Select Case t
+        Select Case UCase(Text)
             Case "<<UNITID>>"
                 Return g.UnitID
             Case "<<UNITNAME>>"

@@ -254,7 +254,7 @@ Namespace ReportTests
     ''' <summary>The rules the report and analysis jobs rest on.</summary>
     Public Class ReportRegelTests
         <Fact> Public Sub StandartabwTeiltDurchNMinusEins()
-            Dim w As New FRAnalyse, m = GetType(FRAnalyse).GetMethod("standartabw", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim w As New FRAnalyse, m = GetType(FRAnalyse).GetMethod("standardabw", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim a() As Object = {New Single() {2, 4, 6}, 3.0F, 0.0F, 0.0F, 0.0}
             m.Invoke(w, a)
             Assert.Equal("2 4 4", String.Join(" ", a(2), a(3), a(4)))
