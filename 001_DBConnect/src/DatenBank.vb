@@ -76,19 +76,15 @@ Module DatenBank
     End Sub
     '
     Public Sub UnitSchreiben()
-        Dim DA As New OleDb.OleDbDataAdapter
         Dim CMD As New OleDb.OleDbCommand
         Dim DR As OleDb.OleDbDataReader
         Dim Ifound As Boolean
-        Dim SQLtext As String
         '
         If IsNothing(g.AtUnitID) Then Exit Sub
         CMD.Connection = Con
-        SQLtext = "Select * from tblVoltechATUnitID WHERE ATUnitID = ?"
-        CMD.CommandText = SQLtext
+        CMD.CommandText = "Select * from tblVoltechATUnitID WHERE ATUnitID = ?"
         ' OleDb binds ? by position, not by name. The name here is only a label.
         CMD.Parameters.Add("ATUnitID", OleDb.OleDbType.VarChar).Value = g.AtUnitID
-        DA.SelectCommand = CMD
         DR = CMD.ExecuteReader
         Ifound = False
         If DR.HasRows Then
@@ -152,7 +148,7 @@ Module DatenBank
         CONNSTRING = ConStr(g.AktKonf)
         ' Only one of Con and ConMy is opened. Callers must use the routines that match this
         ' choice: the My routines for MySQL, the others for Access.
-        If g.SQL(g.AktKonf) = 2 Then 'Wenn ausgewählt mySQL sonst Access
+        If g.SQL(g.AktKonf) = MySqlType Then 'Wenn ausgewählt mySQL sonst Access
             ConMy = New MySql.Data.MySqlClient.MySqlConnection
             ConMy.ConnectionString = CONNSTRING
             ConMy.Open() 'Connection öffnen
@@ -219,13 +215,11 @@ Module DatenBank
         ' SQLtext is a select built by the caller to find an existing run. Returns True when the
         ' run already exists, and then nothing is inserted. Returns False after an insert attempt,
         ' even when the insert failed.
-        Dim DA As New OleDb.OleDbDataAdapter
         Dim DR As OleDb.OleDbDataReader
         Dim ifound As Boolean = False
 
         CMD.Connection = Con
         CMD.CommandText = SQLtext
-        DA.SelectCommand = CMD
         DR = CMD.ExecuteReader
         If DR.HasRows Then
             ifound = True
@@ -270,7 +264,6 @@ Module DatenBank
         ' J is the index into takt and is also stored as TestNo. For example, J = 3 writes takt(3)
         ' with TestNo 3.
         Dim CMD As New OleDb.OleDbCommand
-        Dim DA As New OleDb.OleDbDataAdapter
 
         CMD.Connection = Con
         ' Column order must match the order of the Parameters.Add calls below.
@@ -287,8 +280,7 @@ Module DatenBank
         CMD.Parameters.Add("Load_Comp", OleDb.OleDbType.VarChar).Value = takt(J).Load_Comp.ToString
         CMD.Parameters.Add("Result", OleDb.OleDbType.Double).Value = takt(J).Result
         CMD.Parameters.Add("TestStatus", OleDb.OleDbType.VarChar).Value = takt(J).TestStatus
-        ' PassFail stores the run's overall result R.Pass for every single value, not a per-test
-        ' result.
+        ' PassFail stores R.Pass as the caller set it for this value.
         CMD.Parameters.Add("Passfail", OleDb.OleDbType.VarChar).Value = R.Pass
         Try
             CMD.ExecuteNonQuery()

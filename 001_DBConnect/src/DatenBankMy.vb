@@ -84,18 +84,14 @@ Module DatenBankMy
     '
     Public Sub UnitSchreibenMy() ' wenn Unitidentification noch nicht eingeschrieben ist
 
-        Dim DA As New MySqlDataAdapter
         Dim CMD As New MySqlCommand
         Dim DR As MySqlDataReader
         Dim Ifound As Boolean
-        Dim SQLtext As String
 
         CMD.Connection = ConMy
         ' Connector/NET binds @ATUnitID by name.
-        SQLtext = "Select * from tblVoltechATUnitID WHERE ATUnitID = @ATUnitID"
-        CMD.CommandText = SQLtext
+        CMD.CommandText = "Select * from tblVoltechATUnitID WHERE ATUnitID = @ATUnitID"
         CMD.Parameters.Add("@ATUnitID", MySqlDbType.VarChar).Value = g.AtUnitID
-        DA.SelectCommand = CMD
         DR = CMD.ExecuteReader
         Ifound = False
         If DR.HasRows Then
@@ -112,13 +108,11 @@ Module DatenBankMy
     Public Function RunToDBMy(SQLtext As String, ti As Date) As Boolean
         '
         Dim CMD As New MySqlCommand
-        Dim DA As New MySqlDataAdapter
         Dim DR As MySqlDataReader
         Dim ifound As Boolean = False
 
         CMD.Connection = ConMy
         CMD.CommandText = SQLtext
-        DA.SelectCommand = CMD
         DR = CMD.ExecuteReader
         If DR.HasRows Then
             ifound = True
@@ -157,7 +151,6 @@ Module DatenBankMy
         '
         Dim sqltext As String
         Dim CMD As New MySqlCommand
-        Dim DA As New MySqlDataAdapter
 
         CMD.Connection = ConMy
         sqltext = "INSERT INTO tblVoltechResults ( ResultID,RunID,TestID,TestNo,OC_Comp,SC_Comp,Load_Comp,Result,TestStatus,PassFail) VALUES  "
@@ -173,7 +166,7 @@ Module DatenBankMy
         CMD.Parameters.Add("Load_Comp", MySqlDbType.VarChar).Value = takt(J).Load_Comp.ToString
         CMD.Parameters.Add("Result", MySqlDbType.Double).Value = takt(J).Result
         CMD.Parameters.Add("TestStatus", MySqlDbType.VarChar).Value = takt(J).TestStatus
-        ' PassFail is the run's overall result R.Pass, the same for every value of the run.
+        ' PassFail stores R.Pass as the caller set it for this value.
         CMD.Parameters.Add("Passfail", MySqlDbType.VarChar).Value = R.Pass
         Try
             CMD.ExecuteNonQuery()

@@ -9,14 +9,10 @@ Public Class FRServer
 
     Private ComPort As String
     Private oSR As New Object
-    Dim vntResult(99) As Object
     Dim Anzahl, AnzGut, AnzSchlecht As Object
-    Dim Geladen As Boolean
     Dim TNr, ZNr As Integer
     Dim Puffer As String
     Dim PassFail, PassFailAll As Boolean
-    Dim SendBuff(30) As Byte
-    Dim RSSchreiben As System.Threading.Thread
     Dim Temp As Single
     Dim Ablauf, Funktion As Integer
 
@@ -119,7 +115,7 @@ Public Class FRServer
     Private Sub serverpfad()
 
         Dim Str As String
-        'Choose data file
+        'server.exe wählen
         OpenFileDialog1.Filter = ""
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.InitialDirectory = "C:\Program Files (x86)\Voltech Instruments"
@@ -205,7 +201,7 @@ Public Class FRServer
             If iAnzahl = 0 Then
                 Antwort = MsgBox("Das Programm Server.exe wurde noch nicht gestartet. Soll es nun gestartet werden?", MsgBoxStyle.YesNo)
                 If Antwort = vbYes Then
-                    Dim ProgrammStarten = Process.Start(a.ServPfad + "\Server.exe", 1)
+                    Process.Start(a.ServPfad + "\Server.exe", 1)
                 Else
                     Exit Sub
                 End If
@@ -238,7 +234,6 @@ Public Class FRServer
 
     Private Sub MÜberstop_Click(sender As Object, e As EventArgs) Handles MÜberstop.Click, TSStop.Click
 
-        Dim i As Integer
 
         ' Only Timer1 stops here. Timer2 and the serial ports stay as they are.
         Timer1.Enabled = False
@@ -255,11 +250,6 @@ Public Class FRServer
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 
-        Static n As Long
-
-        n += 1
-        Dim CRLF As String
-        Dim Zeichen As Integer
 
         If a.ComDireckt = True Then
             Sp1_Datenlesen()
@@ -343,7 +333,7 @@ Public Class FRServer
             Dim Antwort As String = oSR.NewDataAvailable(a.ComPortServer)
             If Antwort = "1" Then
                 ' Header data and the correction file are read only while no part ID is shown in
-                ' DG1, which is once per part.
+                ' DG1.
                 If DG1(1, 0).Value = "" Then
                     TestDaten()
                     ' ServPfad is joined directly to the file name, so it has to end in a
@@ -402,7 +392,6 @@ Public Class FRServer
 
                 If text > "" Then
                     TextBox1.Text = text
-                    text = ""
                     Ablauf = 2
 
                 End If
@@ -435,7 +424,7 @@ Public Class FRServer
         DG1(1, 9).Value = gd.options
         DG1(1, 10).Value = gd.partseriennummer
 
-        ' One spare row beyond the tests. Test i is written to row i - 1.
+        ' Two spare rows beyond the tests. Test i is written to row i - 1.
         DG2.RowCount = gd.maxtest + 1
 
         For ia = 1 To gd.maxtest - 1
@@ -513,13 +502,11 @@ Public Class FRServer
         '-------------------------------------------
 
         Dim test As String
-        Dim testnr As Integer
-        Dim Einheit, Soll As String
+        Dim Einheit As String
         Dim MinWert, MaxWert, Wert As Single
         Dim maxl, minl, result As String
         Dim taktd As Double
-        Dim wert1, wert2, Pol As String
-        Dim sollpol As Single
+        Dim Pol As String
 
 
         oSR = CreateObject("Server.Results")       ' OLE-Objekt öffnen
@@ -580,9 +567,7 @@ Public Class FRServer
 
             ' Tests without a matching Grw entry get no value in column 4.
             If Grw.Length > i Then
-                Dim x06 = Grw(i).TKFunk
-
-                Select Case x06
+                Select Case Grw(i).TKFunk
                     Case "Temperaturmessung PT100"
                         Temp = MUPlinear.PT100(takt(i).Wert, 100)
                         DG2(4, i - 1).Value = Format(Temp, "###.00 °C")
@@ -672,7 +657,7 @@ Public Class FRServer
     ''' <summary>
     ''' Left empty, because incoming data are read by the timers instead.
     ''' </summary>
-    Private Sub SerialPort1_DataReceived(sender As Object, e As IO.Ports.SerialDataReceivedEventArgs) Handles SerialPortS.DataReceived
+    Private Sub SerialPortS_DataReceived(sender As Object, e As IO.Ports.SerialDataReceivedEventArgs) Handles SerialPortS.DataReceived
 
     End Sub
 
@@ -684,7 +669,7 @@ Public Class FRServer
     Private Sub Sp1_Datenlesen()
 
         Dim Bytes As Integer
-        Dim s, s1, s2 As String
+        Dim s, s1 As String
 
         Do While SerialPortS.BytesToRead <> 0
             'Empfangenes Bytes einlesen
@@ -708,7 +693,6 @@ Public Class FRServer
                     ' This drops the handled frame together with its null, so the next frame
                     ' starts at the front of Puffer.
                     If Not (Puffer.Length < Bytes) Then Puffer = Mid(Puffer, Bytes + 1)
-                    s1 = ""
                 End If
             Loop While Bytes >= 6
 
@@ -720,8 +704,7 @@ Public Class FRServer
     ''' SerialPort raises this event on a worker thread, not the UI thread. It only updates rs, and
     ''' Timer1 displays rs.Cts.
     ''' </summary>
-    Private Sub SerialPort1_PinChanged(sender As System.Object, e As System.IO.Ports.SerialPinChangedEventArgs) Handles SerialPortS.PinChanged
-        Dim Value As Integer
+    Private Sub SerialPortS_PinChanged(sender As System.Object, e As System.IO.Ports.SerialPinChangedEventArgs) Handles SerialPortS.PinChanged
 
         Select Case e.EventType
             Case IO.Ports.SerialPinChange.Break
@@ -740,18 +723,10 @@ Public Class FRServer
     Public Sub AuswertenS(ByVal X As String)
         'X enthält den ganzen Text
 
-        Dim i, ip, id, ie As Integer
-        Dim s, s1, s2 As String
-        Dim Zeichen As Integer
-        Dim textb, Einheit As String
-        Dim testnr As Integer
-        Dim sollp, istp, maxl, minl, mincut As Single
-        Dim value As ArrayList
-        Dim test, sollpol, polpass, istpol As String
+        Dim s As String
         Dim an As Boolean
         Dim Data() As String
         Dim Feld() As String
-        Dim datalenght As Integer
 
         Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
         Dim bb(30) As Byte
@@ -911,7 +886,6 @@ Public Class FRServer
                         If (rs.ServEndeZ = 256) Then rs.ServEndeZ = 0
                         SerialPortS.Write(bb, 0, 22)
                         gd.neu_grund = True
-                        an = False
                     End If
                 End If
         End Select
@@ -923,7 +897,6 @@ Public Class FRServer
         Dim s As String
         Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
         Dim bb(30) As Byte
-        Dim i As Integer
 
         s = Chr(&H23) + "210" + Chr(rs.ServEndeZ) + Chr(&H1) + Chr(193) + "S_RUN" + vbLf + Chr(151)
         bb = Txos.GetBytes(s)
@@ -977,7 +950,6 @@ Public Class FRServer
     Public Sub LoadProgServer(sender As Object, e As EventArgs)
 
         Dim Antwort As String
-        Dim i As Integer
         Dim bb(500) As Byte
         Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
         Dim s As String
@@ -1005,9 +977,8 @@ Public Class FRServer
     Function LoadProgToAT(ByVal FileName As String) As String
 
         Dim Antwort As String
-        Dim Port As Integer
 
-        Dim Good As Boolean
+        Dim Fertig As Boolean
         Dim vntGetrennt() As String = Nothing
         Dim Meldung As String = ""
 
@@ -1036,7 +1007,7 @@ Public Class FRServer
 
         oSR = CreateObject("Server.Results")       ' OLE-Objekt öffnen
 
-        Good = False
+        Fertig = False
         ' Polls the server until it answers with something other than "LOADING". Each poll
         ' advances the progress bar by 2 and wraps it to 0 after 97, so it stays within 0..100.
         Do
@@ -1044,10 +1015,10 @@ Public Class FRServer
             Select Case Antwort
                 Case "PROGRAM DOES NOT EXIST"
                     Meldung = a.FileName + "   " + Antwort
-                    Good = True
+                    Fertig = True
                 Case "INVALID PROGRAM"
                     Meldung = a.FileName + " is a  " + Antwort
-                    Good = True
+                    Fertig = True
                 Case "LOADING"
                     TSL3.Text = My.Resources.Resource1.programm + " " + a.FileName + " " + My.Resources.Resource1.intester
                     If TSProgressBar1.Value > 97 Then
@@ -1058,13 +1029,13 @@ Public Class FRServer
                     warten(500)
                 Case "LOADED"
                     Meldung = My.Resources.Resource1.programm + " " + a.FileName + " " + My.Resources.Resource1.geladen
-                    Good = True
+                    Fertig = True
                 Case Else
                     MsgBox("Fehler : " + Antwort)
-                    Good = True
+                    Fertig = True
             End Select
 
-        Loop While Good = False
+        Loop While Fertig = False
 lab1:
 
         LoadProgToAT = Meldung
@@ -1095,9 +1066,6 @@ lab1:
         Dim sr As System.IO.StreamReader
         Dim s As String
         Dim Sende As String
-        Dim i As Integer
-        Dim aa, bb As Integer
-        Dim v As System.Text.Encoding
 
         If Filename = "" Then
             OpenFileDialog1.InitialDirectory = "C:\Program Files (x86)\Voltech Instruments\Voltech AT Server"
@@ -1121,8 +1089,7 @@ lab1:
         gd.maxtest = 0
         Do
             s = sr.ReadLine
-            aa = AuswertenE(s, gd.maxtest)
-            If aa <> 0 Then TestZeigenE()
+            If AuswertenE(s, gd.maxtest) <> 0 Then TestZeigenE()
             ' Once a sent line contains "[Custom Text]", iz counts the following lines. The ninth
             ' line after it is sent with flag 2, and the transfer then stops without reading
             ' further lines.
@@ -1194,40 +1161,39 @@ lab1:
     End Function
 
     Private Function AuswertenE(ByVal t As String, ByRef z As Integer) As Integer
-        'von t werden die Daten in die Datenbank geschrieben
+        'von t werden die Daten in gd, takt und DG1 geschrieben
         'von z wird die Testnummer zurückgeliefert
         Static Funktion As Integer
         Dim Data() As String
-        Dim i As Integer
 
         AuswertenE = 0
         Select Case t
             Case "[Part]"
-                Funktion = 1
+                Funktion = Part
 
             Case "[Fixture]"
-                Funktion = 2
+                Funktion = Fixture
 
             Case "[Header]"
-                Funktion = 3
+                Funktion = Header
 
             Case "[Bins]"
-                Funktion = 4
+                Funktion = Bins
 
             Case "[Listing]"
-                Funktion = 5
+                Funktion = Listing
                 ' The test numbers and the custom text lines are counted from 0 again at the start
                 ' of each section.
                 z = 0
 
             Case "[Custom Text]"
-                Funktion = 6
+                Funktion = Custom
                 z = 0
 
             Case Else
                 Select Case Funktion
 
-                    Case 1
+                    Case Part
                         If t > "" Then
                             gd.Part = t
                             DG1(1, 7).Value = t
@@ -1236,10 +1202,10 @@ lab1:
                             Funktion = -1
                         End If
 
-                    Case 2
+                    Case Fixture
                         If t > "" Then gd.FixtureID = t : DG1(1, 8).Value = t : Funktion = -1
 
-                    Case 6
+                    Case Custom
                         z = z + 1
                         Select Case z
                             Case 4
@@ -1259,10 +1225,10 @@ lab1:
                                 Funktion = -1
                         End Select
 
-                    Case 3
+                    Case Header
                         'Header wird nicht gelesen, daher keine Funktion
 
-                    Case 5
+                    Case Listing
 
                         ' Each non-empty listing line is one test. z becomes its number, and the
                         ' return value 1 tells the caller to add a grid row.
@@ -1414,7 +1380,7 @@ lab1:
 
     End Sub
 
-    Private Sub ComboBox1_Click(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_TextChanged(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged
 
         ' The INI section is "Liveanzeige" followed by the window caption from its seventh
         ' character. Green marks a value that has been stored.
@@ -1471,27 +1437,23 @@ lab1:
 
     Private Sub TSProgramm_Click(sender As Object, e As EventArgs) Handles TSProgramm.Click, MTestSchreiben.Click
 
-        Dim text As String = ""
-
         If a.ComDireckt = True Then
-            LoadProgEditor(text)
+            LoadProgEditor("")
         Else
 
-            LoadProgToAT(text)
+            LoadProgToAT("")
         End If
 
     End Sub
 
-    Public Sub Programmxxxx(ByVal PartName As String)
+    Public Sub ProgrammSendenCom(ByVal PartName As String)
 
         Dim Text As String
         Dim Bytes(500) As Byte
         Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
         Dim i As Integer
 
-        Dim j As Integer
         Dim Filename As String = ""
-        Dim Ende As Integer
         PartName = LTrim(PartName)
         Filename = a.ServPfad + PartName + ".atp"
         Dim sr As System.IO.StreamReader
@@ -1548,12 +1510,10 @@ lab1:
 
     Private Sub ProglisteCom()
 
-        Dim Antwort As String
         Dim i As Integer
         Dim Bytes(50) As Byte
         Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
         Dim s As String
-        Dim anwort As Integer
 
 
         'Programme auf der Festplatte
@@ -1572,23 +1532,22 @@ lab1:
         Dim Files() As String
         Files = System.IO.Directory.GetFiles(a.ServPfad, "*.atp", System.IO.SearchOption.TopDirectoryOnly)
         Dim atitems() As String
-        Dim tned As String
+        Dim ProgName As String
         For i = 0 To Files.Count - 1
 
-            atitems = Files(i).Split("\")
             Dim whole = My.Computer.FileSystem.ReadAllText(Files(i))
             atitems = whole.Split(vbLf)
-            tned = atitems(6).Substring(0, atitems(6).Length - 1)
+            ProgName = atitems(6).Substring(0, atitems(6).Length - 1)
             Dim Datalength As Integer
-            Datalength = tned.Length + 22
+            Datalength = ProgName.Length + 22
             ' Flag 1 marks the first file, 2 the last and 0 the others. An empty folder sends
             ' nothing after the reply.
             If (i = 0) Then
-                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,1," + tned + vbCr + vbLf + vbNullChar
+                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,1," + ProgName + vbCr + vbLf + vbNullChar
             ElseIf (i = Files.Count - 1) Then
-                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,2," + tned + vbCr + vbLf + vbNullChar
+                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,2," + ProgName + vbCr + vbLf + vbNullChar
             Else
-                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,0," + tned + vbCr + vbLf + vbNullChar
+                s = "#218xx" + Chr(193) + "S_LIST_PROG_A,0," + ProgName + vbCr + vbLf + vbNullChar
             End If
             Bytes = Txos.GetBytes(s)
             Bytes(0) = &H23 'Startzeichen
@@ -1627,7 +1586,6 @@ lab1:
 
         If a.ComDireckt = True Then
 
-            Dim i As Integer
             Dim bb(30) As Byte
             Dim Txos As System.Text.Encoding = System.Text.Encoding.Default
             Dim s As String

@@ -4,7 +4,7 @@ Public Class FrBrimenix
     Private arrText As New ArrayList
     ''' <summary>
     ''' One row per result line of the selected block, one column per header field. BlockLesen
-    ''' resizes it, and RunSchreiben and DatenEsetzen read it by row offset from Brimenix(zeile).Start.
+    ''' resizes it, and RunSchreiben and DatenErsetzen read it by row offset from Brimenix(zeile).Start.
     ''' </summary>
     Private FD(10, 10) As String
 
@@ -39,12 +39,9 @@ Public Class FrBrimenix
         Dim anzres As Integer
         Dim brimenixNr As Integer
         Dim arr() As String
-        Dim resulta As String = ""
         ' Verarbeiten der files mit *brimenix aus Verzeichnis
-        Dim datei As String
         Dim akt As Integer = 1
 
-        Dim kodierung As System.Text.Encoding
         Dim instream As StreamReader
         Dim leseln As String
         Dim lese As String
@@ -67,16 +64,13 @@ Public Class FrBrimenix
                 End If
             End With
         End If
-        kodierung = System.Text.Encoding.Default
-
         Try
             instream = New StreamReader(Sfilename)
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub
         End Try
-        leseln = ""
-        ' lese alle Zeilen eines Testdefinitionfiles ein
+        ' lese alle Zeilen der Ergebnisdatei ein
         Do
             leseln = instream.ReadLine
             If Not (leseln Is Nothing) Then
@@ -86,8 +80,7 @@ Public Class FrBrimenix
         instream.Close()
 
         Gitter3.CurrentCell = Gitter3.Item(3, 0)
-        Dim anzahl As Integer = arrText.Count - 1
-        For akt = 0 To anzahl
+        For akt = 0 To arrText.Count - 1
             lese = arrText.Item(akt)
             ' Quotes are removed before splitting on commas, so a field value must not contain a
             ' comma itself.
@@ -156,7 +149,7 @@ Public Class FrBrimenix
                         g.UnitID = arrATUnitID(1)
                         ' The text before the colon loses its last two characters. For "XYZ
                         ' ID:123", UnitTyp is "XYZ " and AtUnitID is "XYZ123".
-                        g.UnitTyp = arrATUnitID(0).Substring(0, CInt(arrATUnitID(0).Length) - 2)
+                        g.UnitTyp = arrATUnitID(0).Substring(0, arrATUnitID(0).Length - 2)
                         g.AtUnitID = g.UnitTyp.Trim & g.UnitID.Trim
                         Gitter1.Item(0, 3).Value = g.UnitTyp & " ID:"
                         Debug.Print(g.UnitTyp)
@@ -331,7 +324,7 @@ Public Class FrBrimenix
                     Else
                         Takt(testNr).Checktyp = "MIN"
                     End If
-                    DGTest.Item("DGTCheck", testNr - 1).Value = CStr(Takt(testNr).Checktyp)
+                    DGTest.Item("DGTCheck", testNr - 1).Value = Takt(testNr).Checktyp
                 Case "Maximum"
                     If IsNumeric(arrres(akt)) Then
                         Takt(testNr).MaxLimit = arrres(akt).Replace(".", ",")
@@ -347,7 +340,7 @@ Public Class FrBrimenix
 
                         End If
                     End If
-                    DGTest.Item("DGTCheck", testNr - 1).Value = CStr(Takt(testNr).Checktyp)
+                    DGTest.Item("DGTCheck", testNr - 1).Value = Takt(testNr).Checktyp
                     DGTest.Item("DGTMax", testNr - 1).Value = arrres(akt)
                 Case "Reading"
                     Takt(testNr).resultPos = akt
@@ -363,7 +356,6 @@ Public Class FrBrimenix
         ' The number of tests in this block. The result loops run from 1 to this value.
         g.maxtest = testNr
 
-        anztest = 1
         Gitter2.RowCount = 13
 
         TSSL1.Text = "Daten lesen"
@@ -424,7 +416,6 @@ Public Class FrBrimenix
     ''' and RunSchreiben writes rows that depend on both.
     ''' </summary>
     Private Sub LesenSchreiben(ByVal nureins As Boolean)
-        Dim takt As Integer = 0
 
         ' Index 1 of the combo box selects replacing existing results.
         If TSCErsetzen.SelectedIndex = 1 Then
@@ -433,33 +424,33 @@ Public Class FrBrimenix
             g.Aktualisieren = False
         End If
         ' A value of 2 selects the MySQL path. Every other value uses the OleDb path.
-        If g.SQL(g.AktKonf) = 2 Then
+        If g.SQL(g.AktKonf) = MySqlType Then
             DatenBankMy.UnitSchreibenMy()
         Else
             DatenBank.UnitSchreiben()
         End If
         If nureins Then
-            Dim step0 As Integer = Gitter3.CurrentRow.Index
-            BlockLesen(step0 + 1)
+            Dim reihe As Integer = Gitter3.CurrentRow.Index
+            BlockLesen(reihe + 1)
             DGTest.Refresh()
-            g.Zeit = TimeValue(Gitter3.Item(6, step0).Value)
-            R.Part = Gitter3.Item(1, step0).Value
+            g.Zeit = TimeValue(Gitter3.Item(6, reihe).Value)
+            R.Part = Gitter3.Item(1, reihe).Value
             g.PartID = R.Part
-            g.FixtureID = Gitter3.Item(4, step0).Value
-            g.BatchID = Gitter3.Item(2, step0).Value
-            g.Benutzer = Gitter3.Item(3, step0).Value
+            g.FixtureID = Gitter3.Item(4, reihe).Value
+            g.BatchID = Gitter3.Item(2, reihe).Value
+            g.Benutzer = Gitter3.Item(3, reihe).Value
             TestSchreiben()
-            RunSchreiben(step0 + 1)
+            RunSchreiben(reihe + 1)
             Gitter3.Refresh()
         Else
-            For step0 As Integer = 0 To Gitter3.RowCount - 1
+            For reihe As Integer = 0 To Gitter3.RowCount - 1
                 ' The unit record is written again only when CATID differs from the previous checked row.
                 ' Consecutive blocks of the same unit write it once.
-                If Gitter3.Item(0, step0).Value = True AndAlso Gitter3.Item("CATID", step0).Value <> g.AtUnitID Then
-                    g.AtUnitID = Gitter3.Item("CATID", step0).Value
-                    g.UnitID = Brimenix(step0 + 1).Unitid
-                    g.UnitTyp = Brimenix(step0 + 1).Unittyp
-                    If g.SQL(g.AktKonf) = 2 Then
+                If Gitter3.Item(0, reihe).Value = True AndAlso Gitter3.Item("CATID", reihe).Value <> g.AtUnitID Then
+                    g.AtUnitID = Gitter3.Item("CATID", reihe).Value
+                    g.UnitID = Brimenix(reihe + 1).Unitid
+                    g.UnitTyp = Brimenix(reihe + 1).Unittyp
+                    If g.SQL(g.AktKonf) = MySqlType Then
                         DatenBankMy.UnitSchreibenMy()
                     Else
                         DatenBank.UnitSchreiben()
@@ -467,21 +458,21 @@ Public Class FrBrimenix
                 End If
 
                 ' A block without result rows has no time in column 6 and nothing to write.
-                If Gitter3.Item(0, step0).Value = True AndAlso Gitter3.Item(6, step0).Value IsNot Nothing Then
-                    Gitter3.Rows(step0).DefaultCellStyle.BackColor = Color.LightBlue
-                    BlockLesen(step0 + 1)
+                If Gitter3.Item(0, reihe).Value = True AndAlso Gitter3.Item(6, reihe).Value IsNot Nothing Then
+                    Gitter3.Rows(reihe).DefaultCellStyle.BackColor = Color.LightBlue
+                    BlockLesen(reihe + 1)
                     DGTest.Refresh()
-                    g.Zeit = TimeValue(Gitter3.Item(6, step0).Value)
-                    R.Part = Gitter3.Item(1, step0).Value
+                    g.Zeit = TimeValue(Gitter3.Item(6, reihe).Value)
+                    R.Part = Gitter3.Item(1, reihe).Value
                     g.PartID = R.Part
-                    g.FixtureID = Gitter3.Item(4, step0).Value
-                    g.BatchID = Gitter3.Item(2, step0).Value
-                    g.Benutzer = Gitter3.Item(3, step0).Value
+                    g.FixtureID = Gitter3.Item(4, reihe).Value
+                    g.BatchID = Gitter3.Item(2, reihe).Value
+                    g.Benutzer = Gitter3.Item(3, reihe).Value
                     TestSchreiben()
-                    RunSchreiben(step0 + 1)
-                    Gitter3.Rows(step0).DefaultCellStyle.BackColor = Color.LightGreen
+                    RunSchreiben(reihe + 1)
+                    Gitter3.Rows(reihe).DefaultCellStyle.BackColor = Color.LightGreen
                     Gitter3.Refresh()
-                    Gitter3.FirstDisplayedScrollingRowIndex = step0
+                    Gitter3.FirstDisplayedScrollingRowIndex = reihe
                 End If
                 ' Lets the stop button's click run during the loop so that g.abbruch can become
                 ' True.
@@ -534,18 +525,17 @@ Public Class FrBrimenix
             ' ID appends the two-digit test number, e.g. test 3 adds "03".
             g.RunID = Trim(g.UnitID) & Format(g.Datum, "yyyyMMdd") & Format(R.Time, "HHmmss")
 
-            Dim unitOK As Boolean = False
-            If g.SQL(g.AktKonf) = 2 Then
+            Dim runVorhanden As Boolean = False
+            If g.SQL(g.AktKonf) = MySqlType Then
                 sqlst = "select * from tblVoltechRunID WHERE RunID = '" & MySqlHelper.EscapeString(g.RunID) & "'"
-                unitOK = DatenBankMy.RunToDBMy(sqlst, ux)
+                runVorhanden = DatenBankMy.RunToDBMy(sqlst, ux)
             Else
                 sqlst = "select * from tblVoltechRunID WHERE RunID = '" & g.RunID.Replace("'", "''") & "'"
-                unitOK = DatenBank.RunToDB(sqlst, ux)
+                runVorhanden = DatenBank.RunToDB(sqlst, ux)
             End If
             ' Only when the run lookup returns False are the results of this row written test by
             ' test.
-            If unitOK = False Then
-                '    ' Daten in vorhandener Ergebnismenge vorhanden
+            If runVorhanden = False Then
 
                 For testNr = 1 To g.maxtest
                     ' Tests that TestSchreiben left without a TestID are not written.
@@ -555,7 +545,6 @@ Public Class FrBrimenix
                     ausgabe = g.RunID & testNr.ToString("00")
 
 
-                    Dim anze As Integer = Takt(testNr).Start
                     If Takt(testNr).Mnemonic = "CTY" Then
                         ' CTY is stored as 1 for PASS and 0 otherwise. Other tests read the number
                         ' at resultPos and the pass/fail text in the next column. A non-numeric
@@ -581,7 +570,7 @@ Public Class FrBrimenix
                         End If
                     End If
                     Takt(testNr).TestStatus = "0000"
-                    If g.SQL(g.AktKonf) = 2 Then
+                    If g.SQL(g.AktKonf) = MySqlType Then
                         DatenBankMy.ResultToDbMy(ausgabe, testNr)
                     Else
                         DatenBank.ResultToDb(ausgabe, testNr)
@@ -590,7 +579,7 @@ Public Class FrBrimenix
                 'Daten in neuer Ergebnismenge hinzufügen
             Else
                 If g.Aktualisieren = True Then
-                    If g.SQL(g.AktKonf) <> 2 Then DatenEsetzen(New OleDb.OleDbCommand("", DatenBank.Con), g.RunID, akt)
+                    If g.SQL(g.AktKonf) <> MySqlType Then DatenErsetzen(New OleDb.OleDbCommand("", DatenBank.Con), g.RunID, akt)
                 End If
             End If
         Next
@@ -609,7 +598,6 @@ Public Class FrBrimenix
 
         cmd.Connection = Con
         'Erstellen der ResultId
-        Resultid = R.RunID & j.ToString("00")
         Resultid = R.RunID & j.ToString("00")
 
         If Ersetzen Then
@@ -666,7 +654,7 @@ Public Class FrBrimenix
 
     End Function
 
-    Private Sub DatenEsetzen(ByVal CMD As OleDb.OleDbCommand, ByVal Runid As String, akt As Integer)
+    Private Sub DatenErsetzen(ByVal CMD As OleDb.OleDbCommand, ByVal Runid As String, akt As Integer)
 
         ' Ersetzen der Daten in tblVoltechResults
 
@@ -711,13 +699,11 @@ Public Class FrBrimenix
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        Dim results As Integer
         For testNr = 1 To g.maxtest
             If IsNothing(Takt(testNr).TestID) Then
                 Continue For
             End If
             Ausgabe = R.RunID & testNr.ToString("00")
-            Dim anze As Integer = Takt(testNr).Start
             If Takt(testNr).Mnemonic = "CTY" Then
                 If FD(akt, Takt(testNr).resultPos).ToUpper = "PASS" Then
                     Takt(testNr).Result = 1
@@ -805,7 +791,7 @@ Public Class FrBrimenix
                 CMD.Parameters.Add("@WhereResultID", OleDb.OleDbType.VarChar).Value = Ausgabe
             End If
             Try
-                results = CMD.ExecuteNonQuery
+                CMD.ExecuteNonQuery()
             Catch ex As Exception
                 Dim antw As MsgBoxResult
                 antw = MsgBox(ex.Message & " Abbruch?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
@@ -864,9 +850,7 @@ Public Class FrBrimenix
                     ' New TestID: unit, date and time of the block plus the two-digit test number,
                     ' e.g. test 4 ends in "04".
                     Takt(i).TestID = Trim(g.UnitID) & Format(g.Datum, "yyyyMMdd") & Format(g.Zeit, "HHmmss") & i.ToString("00")
-                    If (Takt(i).MinLimit = 0) And (Takt(i).MaxLimit = 0) Then
-                    End If
-                    If g.SQL(g.AktKonf) = 2 Then
+                    If g.SQL(g.AktKonf) = MySqlType Then
                         DatenBankMy.DSTestidMy(Takt(i))
                     Else
                         DatenBank.DSTestid(Takt(i))

@@ -18,7 +18,7 @@ Public Class Frlösch
     Private Sub Frlösch_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         LV1.Items.Clear()
-        ComboBox1.Items.Clear()  ' Teilnummern geraeteFertig
+        ComboBox1.Items.Clear()  ' Geräte
         For i As Integer = 0 To DatenBank.DTUnit.Rows.Count - 1 Step 1
             geraetnr(i) = DatenBank.DTUnit.Rows(i).Item("ATUnitID")
             ComboBox1.Items.Add(DatenBank.DTUnit.Rows(i).Item("UNITTYPE") & " " & DatenBank.DTUnit.Rows(i).Item("UNITID"))
@@ -30,10 +30,7 @@ Public Class Frlösch
     End Sub
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
 
-        Dim tmp As String
-
         If ComboBox1.SelectedIndex > -1 Then
-            tmp = geraetnr(ComboBox1.SelectedIndex)
             Dim reader As OleDb.OleDbDataReader
             Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
             ' Wenn Gerät ausgewählt 
@@ -94,14 +91,13 @@ Public Class Frlösch
 
     Private Sub TSBAlleDatenDesAuftrags_Click(sender As Object, e As EventArgs) Handles TSBAlleDatenDesAuftrags.Click
         Dim strSQL As String
-        Dim Auftrag, h2 As String
+        Dim Auftrag As String
         Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
-        h2 = Gerät
         If LV1.FocusedItem Is Nothing Then Exit Sub
         ' SubItems(1) is the BatchID column filled in the selection handler.
         Auftrag = LV1.FocusedItem.SubItems(1).Text
         command.Connection = con
-        command.Parameters.AddWithValue("@ATUnitID", h2)
+        command.Parameters.AddWithValue("@ATUnitID", Gerät)
         command.Parameters.AddWithValue("@BatchID", Auftrag)
         strSQL = "DELETE tblVoltechResults.* From tblVoltechResults INNER Join tblVoltechRunID On tblVoltechResults.RunID = tblVoltechRunID.RunID"
         strSQL = strSQL + " Where ((tblVoltechRunID.ATUnitID = ?) and (tblvoltechrunID.Batchid = ?));"
@@ -116,12 +112,11 @@ Public Class Frlösch
 
     Private Sub TSBAlleteil_Click(sender As Object, e As EventArgs) Handles TSBAlleteil.Click
         Dim strSQL As String
-        Dim Gerät, Teil As String
+        Dim Teil As String
         Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
         If LV1.FocusedItem Is Nothing Then Exit Sub
         ' The item text is the PartID column.
         Teil = LV1.FocusedItem.Text
-        Gerät = Me.Gerät
         command.Connection = con
         command.Parameters.AddWithValue("@ATUnitID", If(Gerät, String.Empty))
         command.Parameters.AddWithValue("@PartID", Teil)

@@ -15,8 +15,8 @@ Module Mtrafo
     Public vbzkAuto As Boolean
     Public ConStr(3) As String   'AUFBAU aBCcccD
     Public ADOcon As New ADODB.Connection
-    Public Const mysql As Integer = 2
-    Public Const Mssql As Integer = 1
+    Public Const MySqlType As Integer = 2
+    Public Const MsSqlType As Integer = 1
     Public Structure BrimenixBlock
         Dim Start As Integer
         Dim Anzahl As Integer
@@ -484,14 +484,11 @@ Module Mtrafo
         DAVerteil.Fill(ds, "DT_Verteil")
         CBVerteil = New OleDb.OleDbCommandBuilder(DAVerteil)
         DTVerteil = ds.Tables("DT_Verteil")
-        Dim ANZAHL1 As Integer = DTVerteil.Rows.Count
     End Sub
 
     Public Function holmesart(ms As String, einheit As String) As String
         'liefert fuer Holmes die entsprechnde Texte
-        Dim txt As String
-        txt = GetLingu(ms) & " [" & einheit & "]"
-        Return txt
+        Return GetLingu(ms) & " [" & einheit & "]"
     End Function
     Public Function GetLingu(t As String) As String
         'Text zum Schluessel t aus der Tabelle sprache (Schluessel, Deutsch, Englisch), Spalte spr_nr

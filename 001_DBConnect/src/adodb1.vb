@@ -40,8 +40,6 @@ Module adodb1
         'formateiert tabelle : XXXXXXXXXXYYYYMMDDHHNNSS  darin enthalten individua id, jahr, Monat, tag, stunden, Minuten, Sekunden
 
         Dim TB As New ADODB.Recordset
-        Dim datum = Format(Now, "yyyymmdd")
-        Dim Time As String = TimeValue(Now)
         ' Trimmed UnitID, then 8 date digits, then 6 time digits. A 10-character unit ID gives the
         ' 24-character form described above.
         Dim RunID As String = g.UnitID.Trim & Format(Now, "yyyyMMdd") & Format(Now, "HHmmss")
@@ -78,10 +76,10 @@ Module adodb1
         TB.Open("tblvoltechResults", Db, 3, 3)
         ' Needs RunId of at least 18 characters or Substring throws. With i = 5 and j = 3 this
         ' appends "0003" and "03". A j of 100 or more adds three digits.
-        Dim result As String = RunId.Substring(0, 18) & Format(i - 2, "0000") & Format(j, "00")
+        Dim resultId As String = RunId.Substring(0, 18) & Format(i - 2, "0000") & Format(j, "00")
 
         TB.AddNew()
-        TB.Fields("resultid").Value = result
+        TB.Fields("resultid").Value = resultId
         TB.Fields("RunID").Value = RunId
         TB.Fields("testid").Value = takt(j).TestID
         TB.Fields("testno").Value = j
@@ -123,8 +121,7 @@ Module adodb1
         Dim TB As New ADODB.Recordset
         TB.Filter = "ResultID = '" & Replace(ResultID, "'", "''") & "'"
         ' Single quotes are doubled so the ID stays inside the SQL string literal.
-        Dim SQL As String = "select * from tblvoltechresults Where ResultID = '" & Replace(ResultID, "'", "''") & "'"
-        TB.Open(SQL, db, 3, 3)
+        TB.Open("select * from tblvoltechresults Where ResultID = '" & Replace(ResultID, "'", "''") & "'", db, 3, 3)
         ' Writes only when no row has this ResultID, so repeated calls add nothing.
         If TB.EOF Then
             TB.AddNew()
