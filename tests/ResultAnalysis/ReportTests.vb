@@ -100,7 +100,7 @@ Namespace ReportTests
 
         <Fact> Public Sub AnalyseZeigtJeTestDiagrammeUndKennzahlen()
             Dim ini = File.ReadAllText(Ordner & "trafotester.ini")
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "002_ResultAnalysis2017", "src", "Bericht.mk3"), Ordner & "Bericht.mk3", True)
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "ResultAnalysis2017", "Bericht.mk3"), Ordner & "Bericht.mk3", True)
             Dim f = Oeffnen(), t = Melder()
             Meldungen.Clear()
             Try
