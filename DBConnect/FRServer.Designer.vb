@@ -41,7 +41,7 @@ Partial Class FRServer
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
         Me.TSCombo1 = New System.Windows.Forms.ToolStripComboBox()
-        Me.ToolStxx = New System.Windows.Forms.ToolStripLabel()
+        Me.TSLabelEditor = New System.Windows.Forms.ToolStripLabel()
         Me.TSComboE = New System.Windows.Forms.ToolStripComboBox()
         Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
         Me.TSText1 = New System.Windows.Forms.ToolStripTextBox()
@@ -136,7 +136,7 @@ Partial Class FRServer
         '
         resources.ApplyResources(Me.ToolStrip1, "ToolStrip1")
         Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSEnde, Me.ToolStripSeparator1, Me.TSTest, Me.TSProgramm, Me.ToolStripSeparator4, Me.TSStart, Me.TSStatus, Me.TSStop, Me.ToolStripSeparator5, Me.ToolStripLabel1, Me.TSCombo1, Me.ToolStxx, Me.TSComboE, Me.ToolStripLabel2, Me.TSText1, Me.TScanner, Me.TSLabelScanner})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSEnde, Me.ToolStripSeparator1, Me.TSTest, Me.TSProgramm, Me.ToolStripSeparator4, Me.TSStart, Me.TSStatus, Me.TSStop, Me.ToolStripSeparator5, Me.ToolStripLabel1, Me.TSCombo1, Me.TSLabelEditor, Me.TSComboE, Me.ToolStripLabel2, Me.TSText1, Me.TScanner, Me.TSLabelScanner})
         Me.ToolStrip1.Name = "ToolStrip1"
         '
         'TSEnde
@@ -199,10 +199,10 @@ Partial Class FRServer
         Me.TSCombo1.AutoCompleteCustomSource.AddRange(New String() {resources.GetString("TSCombo1.AutoCompleteCustomSource"), resources.GetString("TSCombo1.AutoCompleteCustomSource1")})
         Me.TSCombo1.Name = "TSCombo1"
         '
-        'ToolStxx
+        'TSLabelEditor
         '
-        resources.ApplyResources(Me.ToolStxx, "ToolStxx")
-        Me.ToolStxx.Name = "ToolStxx"
+        resources.ApplyResources(Me.TSLabelEditor, "TSLabelEditor")
+        Me.TSLabelEditor.Name = "TSLabelEditor"
         '
         'TSComboE
         '
@@ -748,7 +748,7 @@ Partial Class FRServer
     Friend WithEvents GroupBox2 As GroupBox
     Friend WithEvents TextBox1 As TextBox
     Friend WithEvents DG2 As DataGridView
-    Friend WithEvents ToolStxx As ToolStripLabel
+    Friend WithEvents TSLabelEditor As ToolStripLabel
     Friend WithEvents TSComboE As ToolStripComboBox
     Friend WithEvents TSLabelScanner As ToolStripLabel
     Friend WithEvents Nummer As DataGridViewTextBoxColumn

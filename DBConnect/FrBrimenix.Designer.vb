@@ -43,7 +43,7 @@ Partial Class FrBrimenix
         Me.ZurückToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DatenLesenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.VerzeichnisTSM1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DateiLesenUndSpeoiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DateiLesenUndSpeichernToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.TSSL1 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.TSSL2 = New System.Windows.Forms.ToolStripStatusLabel()
@@ -219,7 +219,7 @@ Partial Class FrBrimenix
         '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ZurückToolStripMenuItem, Me.DatenLesenToolStripMenuItem, Me.VerzeichnisTSM1, Me.DateiLesenUndSpeoiToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ZurückToolStripMenuItem, Me.DatenLesenToolStripMenuItem, Me.VerzeichnisTSM1, Me.DateiLesenUndSpeichernToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         resources.ApplyResources(Me.DateiToolStripMenuItem, "DateiToolStripMenuItem")
         '
@@ -238,10 +238,10 @@ Partial Class FrBrimenix
         Me.VerzeichnisTSM1.Name = "VerzeichnisTSM1"
         resources.ApplyResources(Me.VerzeichnisTSM1, "VerzeichnisTSM1")
         '
-        'DateiLesenUndSpeoiToolStripMenuItem
+        'DateiLesenUndSpeichernToolStripMenuItem
         '
-        Me.DateiLesenUndSpeoiToolStripMenuItem.Name = "DateiLesenUndSpeoiToolStripMenuItem"
-        resources.ApplyResources(Me.DateiLesenUndSpeoiToolStripMenuItem, "DateiLesenUndSpeoiToolStripMenuItem")
+        Me.DateiLesenUndSpeichernToolStripMenuItem.Name = "DateiLesenUndSpeichernToolStripMenuItem"
+        resources.ApplyResources(Me.DateiLesenUndSpeichernToolStripMenuItem, "DateiLesenUndSpeichernToolStripMenuItem")
         '
         'StatusStrip1
         '
@@ -430,7 +430,7 @@ Partial Class FrBrimenix
     Friend WithEvents DateiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ZurückToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DatenLesenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DateiLesenUndSpeoiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DateiLesenUndSpeichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents TSSL1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents TSSL2 As System.Windows.Forms.ToolStripStatusLabel

@@ -27,7 +27,7 @@ Partial Class Frlösch
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.TSBEnde = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripButton2 = New System.Windows.Forms.ToolStripDropDownButton()
-        Me.TSBAlleDatenDerGerätes = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TSBAlleDatenDesGerätes = New System.Windows.Forms.ToolStripMenuItem()
         Me.TSBAlleDatenDesAuftrags = New System.Windows.Forms.ToolStripMenuItem()
         Me.TSBAlleteil = New System.Windows.Forms.ToolStripMenuItem()
         Me.ComboBox1 = New System.Windows.Forms.ComboBox()
@@ -70,18 +70,18 @@ Partial Class Frlösch
         '
         'ToolStripButton2
         '
-        Me.ToolStripButton2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSBAlleDatenDerGerätes, Me.TSBAlleDatenDesAuftrags, Me.TSBAlleteil})
+        Me.ToolStripButton2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSBAlleDatenDesGerätes, Me.TSBAlleDatenDesAuftrags, Me.TSBAlleteil})
         Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"),System.Drawing.Image)
         Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton2.Name = "ToolStripButton2"
         Me.ToolStripButton2.Size = New System.Drawing.Size(111, 22)
         Me.ToolStripButton2.Text = "Daten löschen"
         '
-        'TSBAlleDatenDerGerätes
+        'TSBAlleDatenDesGerätes
         '
-        Me.TSBAlleDatenDerGerätes.Name = "TSBAlleDatenDerGerätes"
-        Me.TSBAlleDatenDerGerätes.Size = New System.Drawing.Size(197, 22)
-        Me.TSBAlleDatenDerGerätes.Text = "Alle Daten des Gerätes"
+        Me.TSBAlleDatenDesGerätes.Name = "TSBAlleDatenDesGerätes"
+        Me.TSBAlleDatenDesGerätes.Size = New System.Drawing.Size(197, 22)
+        Me.TSBAlleDatenDesGerätes.Text = "Alle Daten des Gerätes"
         '
         'TSBAlleDatenDesAuftrags
         '
@@ -177,7 +177,7 @@ End Sub
     Friend WithEvents DG1 As DataGridView
     Friend WithEvents TSBEnde As ToolStripButton
     Friend WithEvents ToolStripButton2 As ToolStripDropDownButton
-    Friend WithEvents TSBAlleDatenDerGerätes As ToolStripMenuItem
+    Friend WithEvents TSBAlleDatenDesGerätes As ToolStripMenuItem
     Friend WithEvents TSBAlleDatenDesAuftrags As ToolStripMenuItem
     Friend WithEvents TSBAlleteil As ToolStripMenuItem
     Friend WithEvents CTeil As ColumnHeader

@@ -67,7 +67,7 @@ Public Class Frlösch
         If con IsNot Nothing Then con.Close()
     End Sub
 
-    Private Sub TSBAlleDatenDerGerätes_Click(sender As Object, e As EventArgs) Handles TSBAlleDatenDerGerätes.Click
+    Private Sub TSBAlleDatenDesGerätes_Click(sender As Object, e As EventArgs) Handles TSBAlleDatenDesGerätes.Click
         Dim strSQL As String
         Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
         command.Connection = con
