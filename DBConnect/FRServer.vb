@@ -234,7 +234,6 @@ Public Class FRServer
 
     Private Sub MÜberstop_Click(sender As Object, e As EventArgs) Handles MÜberstop.Click, TSStop.Click
 
-
         ' Only Timer1 stops here. Timer2 and the serial ports stay as they are.
         Timer1.Enabled = False
         TSStatus.Image = ImageList1.Images.Item("Rot")
@@ -249,7 +248,6 @@ Public Class FRServer
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-
 
         If a.ComDireckt = True Then
             Sp1_Datenlesen()

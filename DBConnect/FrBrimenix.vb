@@ -544,7 +544,6 @@ Public Class FrBrimenix
                     End If
                     ausgabe = g.RunID & testNr.ToString("00")
 
-
                     If Takt(testNr).Mnemonic = "CTY" Then
                         ' CTY is stored as 1 for PASS and 0 otherwise. Other tests read the number
                         ' at resultPos and the pass/fail text in the next column. A non-numeric
