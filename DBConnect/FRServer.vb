@@ -114,19 +114,19 @@ Public Class FRServer
 
     Private Sub serverpfad()
 
-        Dim Str As String
+        Dim Ordner As String
         'server.exe wählen
         OpenFileDialog1.Filter = ""
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.InitialDirectory = "C:\Program Files (x86)\Voltech Instruments"
         OpenFileDialog1.ShowDialog()
-        Str = OpenFileDialog1.FileName
+        Ordner = OpenFileDialog1.FileName
         ' Cuts the last 10 characters, the length of "server.exe", and keeps the trailing
         ' backslash. Example: "C:\Srv\server.exe" becomes "C:\Srv\". An empty name from a
         ' cancelled dialog gives "", which is not saved.
-        If Str.Length >= 10 Then Str = Str.Substring(0, Str.Length - 10) Else Str = ""
-        If Str > "" Then
-            a.ServPfad = Str
+        If Ordner.Length >= 10 Then Ordner = Ordner.Substring(0, Ordner.Length - 10) Else Ordner = ""
+        If Ordner > "" Then
+            a.ServPfad = Ordner
             WriteStringIni("allgemein", "serverpfad", a.ServPfad, a.IniDatei)
         End If
 
@@ -250,7 +250,7 @@ Public Class FRServer
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 
         If a.ComDireckt = True Then
-            Sp1_Datenlesen()
+            SpS_Datenlesen()
             If gd.neu_grund = True Then
                 anzeigen()
                 gd.neu_grund = False
@@ -664,7 +664,7 @@ Public Class FRServer
     ''' to AuswertenS. Timer1 and Timer2 both call this on the UI thread, so two readers never run
     ''' at the same time.
     ''' </summary>
-    Private Sub Sp1_Datenlesen()
+    Private Sub SpS_Datenlesen()
 
         Dim Bytes As Integer
         Dim s, s1 As String
@@ -989,14 +989,14 @@ Public Class FRServer
             a.FileName = OpenFileDialog1.FileName
             If a.FileName = "" Then
                 Meldung = "Keine gültiger Filename"
-                GoTo lab1
+                GoTo Ausgang
             Else
                 ' The server expects the bare program name. Example: "C:\P\ABC.atp" becomes "ABC".
                 ' A name without ".atp" returns an empty message.
                 vntGetrennt = a.FileName.Split("\"c, "/"c)
 
                 a.FileName = vntGetrennt(vntGetrennt.Count - 1)
-                If InStr(a.FileName, ".atp") = 0 Then GoTo lab1
+                If InStr(a.FileName, ".atp") = 0 Then GoTo Ausgang
                 a.FileName = a.FileName.Substring(0, InStr(a.FileName, ".atp") - 1)
             End If
         Else
@@ -1034,7 +1034,7 @@ Public Class FRServer
             End Select
 
         Loop While Fertig = False
-lab1:
+Ausgang:
 
         LoadProgToAT = Meldung
 
@@ -1353,7 +1353,7 @@ lab1:
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
 
-        Sp1_Datenlesen()
+        SpS_Datenlesen()
 
     End Sub
 
